@@ -365,6 +365,12 @@ Namespace Docs
             End If
         End Sub
         
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://belrozo/belrozoservices/internal/ListDocAssociations", RequestNamespace:="http://belrozo/belrozoservices/internal/", ResponseNamespace:="http://belrozo/belrozoservices/internal/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function ListDocAssociations(ByVal domain As String, ByVal UserName As String, ByVal Password As String, ByVal IP As String, ByVal DocID As String, ByVal IgnorePerms As Boolean) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("ListDocAssociations", New Object() {domain, UserName, Password, IP, DocID, IgnorePerms})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://belrozo/belrozoservices/internal/Search", RequestNamespace:="http://belrozo/belrozoservices/internal/", ResponseNamespace:="http://belrozo/belrozoservices/internal/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
         Public Function Search(ByVal Domain As String, ByVal Username As String, ByVal Password As String, ByVal IP As String, ByVal DocNumber As String, ByVal Subject As String, ByVal DocTypeID As String, ByVal DocDate As String, ByVal DocDateEnd As String, ByVal CompanyID As String, ByVal ExternalEntityName As String, ByVal PageSize As String, ByVal PageNumber As String) As System.Data.DataSet
             Dim results() As Object = Me.Invoke("Search", New Object() {Domain, Username, Password, IP, DocNumber, Subject, DocTypeID, DocDate, DocDateEnd, CompanyID, ExternalEntityName, PageSize, PageNumber})

@@ -35,7 +35,7 @@ Namespace users
         ''' </summary>
         Public Sub New()
             MyBase.New
-            Me.Url = MySettings.Default.GaltaRio_users_Users
+            Me.Url = My.MySettings.Default.GaltaRio_users_Users
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 Me.UseDefaultCredentials = true
                 Me.useDefaultCredentialsSetExplicitly = false
