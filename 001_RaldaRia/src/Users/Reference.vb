@@ -212,6 +212,9 @@ Namespace Users
     Public Delegate Sub ListSignaturesCompletedEventHandler(ByVal sender As Object, ByVal e As ListSignaturesCompletedEventArgs)
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.4084.0")>  _
+    Public Delegate Sub ValidateLoginCompletedEventHandler(ByVal sender As Object, ByVal e As ValidateLoginCompletedEventArgs)
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.4084.0")>  _
     Public Delegate Sub ListEmailFoldersCompletedEventHandler(ByVal sender As Object, ByVal e As ListEmailFoldersCompletedEventArgs)
     
 End Namespace
