@@ -200,10 +200,10 @@ Public Module BelroZoFunctions
                 End If
                 Filename = MyDocPath + "\" + Filename
                 'create file if they dont exist else append to it
-                If File.Exists(Filename) = True Then
+                If IO.File.Exists(Filename) = True Then
                     sw = New StreamWriter(Filename, True)
                 Else
-                    sw = File.CreateText(Filename)
+                    sw = IO.File.CreateText(Filename)
                 End If
 
                 'log the error message

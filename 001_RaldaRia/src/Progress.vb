@@ -250,7 +250,7 @@ Public Class Progress
 
                     Dim Name As String = Path.GetFileName(FileName)
 
-                    Dim Bytes() As Byte = File.ReadAllBytes(FileName)
+                    Dim Bytes() As Byte = IO.File.ReadAllBytes(FileName)
 
                     ' An empty BelroZo_DocFileID means the file was never filed, so it goes to the
                     ' register area instead.
@@ -513,7 +513,7 @@ Public Class Progress
                     End If
 
                     'Load binary to send to serivce
-                    Dim Bytes() As Byte = File.ReadAllBytes(tempFileName)
+                    Dim Bytes() As Byte = IO.File.ReadAllBytes(tempFileName)
 
                     ' An empty .msg file is never sent.
                     If DocID <> "" AndAlso FileID <> "" AndAlso Bytes.Length > 0 Then
