@@ -1,3 +1,4 @@
+' Part of the Belrozo document server stand-in (see Program.vb), which stands in for a server that can't be had here.
 ''' <summary>
 ''' The ASMX services under /belrozoservices/internal/ that the add-in calls: users, Application,
 ''' docs, file, inbox and Procs. Each call signs in with its UserName and Password (the user's own or

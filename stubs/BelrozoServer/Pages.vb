@@ -1,3 +1,4 @@
+' Part of the Belrozo document server stand-in (see Program.vb), which stands in for a server that can't be had here.
 Imports System.Text
 Imports System.Web
 

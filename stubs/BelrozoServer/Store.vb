@@ -1,3 +1,4 @@
+' Part of the Belrozo document server stand-in (see Program.vb), which stands in for a server that can't be had here.
 ''' <summary>
 ''' The server's data: one DataSet whose tables are laid out here, filled from seed.xml (an element
 ''' per row, named after its table, a child element per column) and then changed by the calls.

@@ -1,3 +1,4 @@
+' Part of the Belrozo document server stand-in (see Program.vb), which stands in for a server that can't be had here.
 ''' <summary>
 ''' The WCF services under /belrozoapiinternal/ (basicHttpBinding, SOAP 1.1 text) that the add-in
 ''' calls: attachments.svc (IAttachments) and docs.svc (IDocs). They sign in by the user name of the
