@@ -18,6 +18,12 @@ Namespace Microsoft.Web.WebView2.WinForms
             Controls.Add(page)
         End Sub
 
+        ' Mono lays out no docked child of a plain Control, so the text box is sized here.
+        Protected Overrides Sub OnSizeChanged(e As EventArgs)
+            MyBase.OnSizeChanged(e)
+            page.Size = ClientSize
+        End Sub
+
         ' Set by the designers; kept, but nothing in the stand-in depends on them.
         Public Property AllowExternalDrop As Boolean
         Public Property CreationProperties As Microsoft.Web.WebView2.Core.CoreWebView2CreationProperties
