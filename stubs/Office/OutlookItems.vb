@@ -578,31 +578,13 @@ Namespace Microsoft.Office.Interop.Outlook
         End Function
     End Class
 
+    ''' <summary>The root items of a conversation: a selection of mail, 1-based.</summary>
     Public Class SimpleItems
-        Implements IEnumerable
-
-        Private ReadOnly _items As Object()
+        Inherits Selection
 
         Friend Sub New(items As Object())
-            _items = items
+            MyBase.New(items)
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _items.Length
-            End Get
-        End Property
-
-        ''' <summary>1-based.</summary>
-        Default Public ReadOnly Property Item(Index As Integer) As Object
-            Get
-                Return _items(Index - 1)
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _items.GetEnumerator()
-        End Function
     End Class
 
 End Namespace
