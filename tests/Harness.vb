@@ -45,8 +45,8 @@ Public Module Harness
         Return mail
     End Function
 
-    ''' <summary>The add-in loaded into the Outlook stand-in, as Office loads it; no dialog on the way.</summary>
-    Public Function StartAddin(app As Outlook.Application) As RaldaRia.AddinModule
+    ''' <summary>The add-in loaded into the Outlook (or Word, Excel, PowerPoint) stand-in, as Office loads it; no dialog on the way.</summary>
+    Public Function StartAddin(app As Object) As RaldaRia.AddinModule
         Dim addin As New RaldaRia.AddinModule With {.HostApplication = app}
         Assert.IsEmpty(Answer(AddressOf addin.RaiseStartupComplete), "dialogs at startup")
         Return addin

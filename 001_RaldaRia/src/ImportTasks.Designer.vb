@@ -87,7 +87,7 @@ Partial Class ImportTasks
 		Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
 		Me.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
 		Me.Name = "ImportTasks"
-		Me.Text = "Importar Contactos"
+		Me.Text = "Importar tarefas"
 		Me.ResumeLayout(False)
 		Me.PerformLayout()
 

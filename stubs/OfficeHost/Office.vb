@@ -110,7 +110,7 @@ Public Module Office
         ElseIf contact IsNot Nothing Then
             parts.AddRange({contact.FullName, contact.Email1Address, contact.CompanyName, contact.JobTitle, contact.BusinessTelephoneNumber, contact.MobileTelephoneNumber})
         ElseIf task IsNot Nothing Then
-            parts.AddRange({task.Subject, task.Status.ToString(), "start " & Stamp(task.StartDate), "due " & Stamp(task.DueDate)})
+            parts.AddRange({task.Subject, task.Status.ToString(), "start " & Stamp(task.StartDate), "due " & Stamp(task.DueDate), "reminder " & If(task.ReminderSet, Stamp(task.ReminderTime), "")})
         End If
         ' Empty fields, and labels left without a value ("due "), are left out.
         Dim text = If(selected, "* ", "  ") & n & ". " & String.Join(" | ", parts.Where(Function(p) p.Trim() <> "" AndAlso Not p.EndsWith(" ")))
@@ -154,7 +154,7 @@ Public Module Office
             Case "open"
                 Dim item = ItemAt(explorer.CurrentFolder, rest)
                 explorer.SelectItems(item)
-                Say("opened in an inspector: " & Describe(app.OpenInspector(item)))
+                Say("opened in an inspector: " & Describe(app.OpenInspector(item)) & vbLf & DirectCast(item, Outlook.ItemBase).Body)
             Case "explorer"
                 DirectCast(explorer, Outlook._Explorer).Activate()
                 Say("active window: " & Describe(app.ActiveWindow()))

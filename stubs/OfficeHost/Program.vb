@@ -119,6 +119,7 @@ Public Module Program
         "forms                        the open windows" & vbLf &
         "dialog                       the open modal dialog, with its text and buttons" & vbLf &
         "press BUTTON                 press a button (by its text) of the open dialog, else of the top window" & vbLf &
+        "close                        close the top window, as its title bar's X does" & vbLf &
         "page                         the text of the page of every visible add-in window" & vbLf &
         "pagescript METHOD ARG ...    call the page's host object, as its script would; also PageScript.M(""a"", ""b"")" & vbLf &
         "quit                         shut down (AddinBeginShutdown) and close" & vbLf &
@@ -238,6 +239,9 @@ Public Module Program
                 Dim d = TopDialog()
                 Say(If(d Is Nothing, "no dialog open", Describe(d)))
             Case "press" : Press(rest)
+            Case "close"
+                Dim top = VisibleForms().LastOrDefault()
+                If top Is Nothing Then Say("no window open") Else top.Close()
             Case "page" : ShowPages()
             Case "pagescript" : CallPage(rest)
             Case "quit", "exit"
