@@ -63,7 +63,8 @@ Public Module Harness
 
     ''' <summary>
     ''' Runs the action as a user at the screen: each modal dialog it opens is answered with the next
-    ''' button named ("Cancel" once they run out) and its message recorded, in order.
+    ''' button named ("Cancel" once they run out; a check box named is ticked first and the next
+    ''' name answers) and its message recorded, in order.
     ''' </summary>
     Public Function Answer(action As Action, ParamArray buttons As String()) As List(Of String)
         Dim texts As New List(Of String)
@@ -78,6 +79,8 @@ Public Module Harness
                     Dim message = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                     texts.Add(If(message Is Nothing, f.Text, CStr(message.GetValue(f))))
                     Dim name = If(answers.Count > 0, answers.Dequeue(), "Cancel")
+                    Dim box = AllControls(f).OfType(Of CheckBox)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = name)
+                    If box IsNot Nothing Then box.Checked = True : name = If(answers.Count > 0, answers.Dequeue(), "Cancel")
                     Dim button = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = name)
                     If button Is Nothing Then f.DialogResult = DialogResult.Cancel Else button.PerformClick()
                 Next

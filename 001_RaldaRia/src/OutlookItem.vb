@@ -247,7 +247,7 @@ Public Class OutlookItem
                 .ToName = GetToEmailName(mailItem)
                 .ToAddress = GetToEmailAddress(mailItem)
                 ' An empty subject is replaced by the localized no-subject label.
-                .Subject = If(Not mailItem.Subject = "" AndAlso (mailItem.EntryID Is Nothing OrElse (mailItem.EntryID IsNot Nothing AndAlso Not .Subject = mailItem.EntryID.ToString())), mailItem.Subject, Common.GetResource("Label_No_Subject_Email"))
+                .Subject = If(Not mailItem.Subject = "" AndAlso (mailItem.EntryID Is Nothing OrElse (mailItem.EntryID IsNot Nothing AndAlso Not mailItem.Subject = mailItem.EntryID.ToString())), mailItem.Subject, Common.GetResource("Label_No_Subject_Email"))
 
                 ' The bytes must be read before the Finally block deletes the temp file.
                 .File = System.IO.File.ReadAllBytes(tempStorePathFile)

@@ -14,7 +14,8 @@ Public Module Office
     ''' <summary>
     ''' The mailbox of mailbox.xml: &lt;mailbox Name Address&gt; with &lt;folder path&gt; for the folders
     ''' to add and &lt;mail&gt;, &lt;contact&gt;, &lt;task&gt; items (attribute folder, else the default
-    ''' one; the other attributes set the properties of those names; the text is the body).
+    ''' one; the other attributes set the properties of those names, or else user properties; the
+    ''' text is the body).
     ''' </summary>
     Public Function LoadMailbox(file As String) As Outlook.Application
         Dim x = XElement.Load(file)
@@ -30,6 +31,7 @@ Public Module Office
             Dim item = app.CreateItem(type)
             For Each a In el.Attributes().Where(Function(at) at.Name <> "folder")
                 Dim p = item.GetType().GetProperty(a.Name.LocalName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
+                If p Is Nothing Then item.UserProperties.Add(a.Name.LocalName, Outlook.OlUserPropertyType.olText).Value = a.Value : Continue For
                 p.SetValue(item, If(p.PropertyType.IsEnum, [Enum].Parse(p.PropertyType, a.Value), Convert.ChangeType(a.Value, p.PropertyType, CultureInfo.InvariantCulture)), Nothing)
             Next
             If el.Value.Trim() <> "" Then item.Body = String.Join(vbCrLf, el.Value.Trim().Split({vbLf}, StringSplitOptions.None).Select(Function(l) l.Trim()))

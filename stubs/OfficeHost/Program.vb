@@ -65,6 +65,10 @@ Public Module Program
             Return 1
         End Try
 
+        ' Under Mono a WCF call made on a thread with the WinForms synchronization context can wait
+        ' out its whole sendTimeout: the HTTP stack posts its reply to the thread blocked in the call.
+        WindowsFormsSynchronizationContext.AutoInstall = False
+        SynchronizationContext.SetSynchronizationContext(Nothing)
         ui = New Control()
         Dim handle = ui.Handle ' made now, so that the reader thread can post to it from the start
         ' Loading the add-in: the module, then its host application; startup is the first command.
@@ -118,7 +122,7 @@ Public Module Program
         "click NAME|CAPTION           click a ribbon button (context: the explorer, the active inspector or the document)" & vbLf &
         "forms                        the open windows" & vbLf &
         "dialog                       the open modal dialog, with its text and buttons" & vbLf &
-        "press BUTTON                 press a button (by its text) of the open dialog, else of the top window" & vbLf &
+        "press BUTTON                 press a button or tick a check box (by its text) of the open dialog, else of the top window" & vbLf &
         "close                        close the top window, as its title bar's X does" & vbLf &
         "page                         the text of the page of every visible add-in window" & vbLf &
         "pagescript METHOD ARG ...    call the page's host object, as its script would; also PageScript.M(""a"", ""b"")" & vbLf &
@@ -363,6 +367,7 @@ Public Module Program
         For Each c In AllControls(f).Where(Function(x) x.Visible)
             If TypeOf c Is Label AndAlso c.Text <> "" Then lines.Add("  " & c.Text)
             If TypeOf c Is TextBox AndAlso TypeOf c.Parent IsNot WebView2 Then lines.Add("  [" & c.Name & ": " & c.Text & "]")
+            If TypeOf c Is CheckBox Then lines.Add("  [" & If(DirectCast(c, CheckBox).Checked, "x", " ") & "] " & c.Text.Replace("&", ""))
         Next
         Dim buttons = AllControls(f).OfType(Of Button)().Where(Function(b) b.Visible).Select(Function(b) "[" & b.Text.Replace("&", "") & "]")
         If buttons.Any() Then lines.Add("  buttons: " & String.Join(" ", buttons))
@@ -381,6 +386,8 @@ Public Module Program
         Dim target = TopDialog()
         Dim candidates = If(target IsNot Nothing, {target}, VisibleForms().AsEnumerable().Reverse())
         For Each f In candidates
+            Dim box = AllControls(f).OfType(Of CheckBox)().FirstOrDefault(Function(b) b.Visible AndAlso String.Equals(b.Text.Replace("&", ""), text, StringComparison.OrdinalIgnoreCase))
+            If box IsNot Nothing Then box.Checked = Not box.Checked : Say("[" & If(box.Checked, "x", " ") & "] " & text & " on " & FormTitle(f)) : Return
             Dim button = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Visible AndAlso String.Equals(b.Text.Replace("&", ""), text, StringComparison.OrdinalIgnoreCase))
             If button Is Nothing Then Continue For
             Say("press [" & text & "] on " & FormTitle(f))
