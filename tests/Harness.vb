@@ -94,6 +94,15 @@ Public Module Harness
         Return texts
     End Function
 
+    ''' <summary>A designer field of the add-in module (a WithEvents field, kept as _name).</summary>
+    Public Function Part(Of T)(addin As RaldaRia.AddinModule, name As String) As T
+        Return GetType(RaldaRia.AddinModule).GetField("_" & name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(addin)
+    End Function
+
+    Public Function Ctl(form As Control, name As String) As Control
+        Return AllControls(form).Single(Function(c) c.Name = name)
+    End Function
+
     Public Function AllControls(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function

@@ -43,8 +43,7 @@ Public Class OutlookJobsTests
     End Sub
 
     Private Function Click(button As String, context As Object, ParamArray answers As String()) As List(Of String)
-        Dim b As ADXRibbonButton = GetType(AddinModule).GetField("_" & button, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(addin)
-        Return Answer(Sub() b.Click(context), answers)
+        Return Answer(Sub() Part(Of ADXRibbonButton)(addin, button).Click(context), answers)
     End Function
 
     ''' <summary>The browser of the add-in's open window of type T.</summary>
@@ -176,7 +175,7 @@ Public Class OutlookJobsTests
         Assert.IsTrue(folders.Tables(0).Rows.Cast(Of DataRow)().Any(Function(r) r("FolderID") = projetos.EntryID), "stored on the server")
         Assert.IsEmpty(Click("AdxRibbonButtonConfigurations", app.ActiveExplorer()))
         Dim form = Windows.Forms.Application.OpenForms.OfType(Of Configurations)().Single()
-        Assert.IsEmpty(Answer(AddressOf CType(AllControls(form).Single(Function(c) c.Name = "BtRefresh"), Button).PerformClick))
+        Assert.IsEmpty(Answer(AddressOf CType(Ctl(form, "BtRefresh"), Button).PerformClick))
         Dim mail = NewMail(app, "Plano de projeto")
         projetos.Items.Add(mail)
         Assert.IsTrue(Pump(Function() Windows.Forms.Application.OpenForms.OfType(Of NewDocTemplate)().Any()), "the registration page opens")

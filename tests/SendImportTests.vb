@@ -61,14 +61,6 @@ Public Class SendImportTests
         Return file
     End Function
 
-    Private Function Ribbon(name As String) As ADXRibbonButton
-        Return GetType(AddinModule).GetField("_" & name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(addin)
-    End Function
-
-    Private Shared Function Ctl(form As Form, name As String) As Control
-        Return AllControls(form).Single(Function(c) c.Name = name)
-    End Function
-
     ''' <summary>Lets the form's worker run to its end, answering the dialogs on the way; their texts.</summary>
     Private Shared Function Finish(form As Form, ParamArray buttons As String()) As List(Of String)
         Dim worker As BackgroundWorker = form.GetType().GetField("_BackgroundWorker1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
@@ -86,7 +78,7 @@ Public Class SendImportTests
     ''' <summary>Send to Belrozo clicked on the open document; the Progress window, run to its end.</summary>
     Private Function Send(app As Object, doc As Object) As Form
         addin = StartAddin(app)
-        Ribbon("AdxRibbonButtonWordExcelPowerPointSend").Click(doc)
+        Part(Of ADXRibbonButton)(addin, "AdxRibbonButtonWordExcelPowerPointSend").Click(doc)
         Dim form = Windows.Forms.Application.OpenForms.OfType(Of Progress)().Single(Function(f) f.Visible)
         Assert.IsEmpty(Finish(form))
         Return form
@@ -168,7 +160,7 @@ Public Class SendImportTests
         app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox).Items.Add(contact)
         For Each selection In {New Object() {mail, contact}, New Object() {mail}}
             app.ActiveExplorer().SelectItems(selection)
-            Ribbon("AdxRibbonButtonSend").Click(app.ActiveExplorer())
+            Part(Of ADXRibbonButton)(addin, "AdxRibbonButtonSend").Click(app.ActiveExplorer())
             Dim form = Windows.Forms.Application.OpenForms.OfType(Of Progress)().Single(Function(f) f.Visible)
             If selection.Length = 2 Then
                 Assert.AreEqual({"O(s) item(s) selecionado(s) deve(m) ser do tipo email."}, Finish(form, "OK"))
@@ -187,7 +179,7 @@ Public Class SendImportTests
         addin = StartAddin(app)
         Dim contacts = app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderContacts).Items
         For run = 1 To 2
-            Ribbon("AdxRibbonButtonImporteContacts").Click(app.ActiveExplorer())
+            Part(Of ADXRibbonButton)(addin, "AdxRibbonButtonImporteContacts").Click(app.ActiveExplorer())
             Dim form = Windows.Forms.Application.OpenForms.OfType(Of ImportContacts)().Single(Function(f) f.Visible)
             Dim shown As New List(Of String)
             AddHandler Ctl(form, "Label1").TextChanged, Sub(s, e) shown.Add(CType(s, Control).Text)
@@ -209,7 +201,7 @@ Public Class SendImportTests
         addin = StartAddin(app)
         Dim tasks = app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderTasks).Items
         For run = 1 To 2
-            Ribbon("AdxRibbonButtonImportTasks").Click(app.ActiveExplorer())
+            Part(Of ADXRibbonButton)(addin, "AdxRibbonButtonImportTasks").Click(app.ActiveExplorer())
             Assert.IsEmpty(Finish(Windows.Forms.Application.OpenForms.OfType(Of ImportTasks)().Last(Function(f) f.Visible)))
             ' Ana's tasks 1 (with a contact) and 2 (with an entity).
             Dim answer As Outlook.TaskItem = tasks.Find("[BelroZoTaskID]=1")
@@ -226,7 +218,7 @@ Public Class SendImportTests
     Public Sub ContactSyncSettingsOpenForTheSignedInUserAndClosingHidesThem()
         Dim app = NewMailbox()
         addin = StartAddin(app)
-        Ribbon("AdxRibbonButtonConfigurationsContacts").Click(app.ActiveExplorer())
+        Part(Of ADXRibbonButton)(addin, "AdxRibbonButtonConfigurationsContacts").Click(app.ActiveExplorer())
         Dim form = Windows.Forms.Application.OpenForms.OfType(Of ImportContactsConfig)().Single(Function(f) f.Visible)
         Assert.IsTrue(Pump(Function() Ctl(form, "WebViewer").Text.Contains("Utilizador: ana (Ana Silva)")), "the page of ana")
         form.Close()

@@ -27,18 +27,9 @@ Public Class StartTests
         If Common.GetContext().UserID <> 1 Then Assert.IsTrue(Common.GetNewContext().Login(), "ana signs in again")
     End Sub
 
-    ''' <summary>A designer field of the add-in module (a WithEvents field, kept as _name).</summary>
-    Private Function Part(Of T)(name As String) As T
-        Return GetType(AddinModule).GetField("_" & name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(addin)
-    End Function
-
     Private Function OpenConfigurations() As Configurations
-        Part(Of ADXRibbonButton)("AdxRibbonButtonConfigurations").Click(app.ActiveExplorer())
+        Part(Of ADXRibbonButton)(addin, "AdxRibbonButtonConfigurations").Click(app.ActiveExplorer())
         Return Windows.Forms.Application.OpenForms.OfType(Of Configurations)().Single(Function(f) f.Visible)
-    End Function
-
-    Private Shared Function Ctl(form As Form, name As String) As Control
-        Return AllControls(form).Single(Function(c) c.Name = name)
     End Function
 
     Private Shared Sub Enter(form As Form, userName As String, password As String)
@@ -153,8 +144,8 @@ Public Class StartTests
         Assert.AreEqual(0, Common.GetContext().UserID)
         Assert.IsNull(addin.CustomEmailEvents)
         Assert.IsNull(addin.CreateDocByRegisterTemplateEvents)
-        Assert.IsTrue(Part(Of ADXRibbonTab)("AdxRibbonTabMail").Visible)
-        CollectionAssert.Contains(Part(Of ADXRibbonTab)("AdxRibbonTabMail").Buttons(), Part(Of ADXRibbonButton)("AdxRibbonButtonConfigurations"))
+        Assert.IsTrue(Part(Of ADXRibbonTab)(addin, "AdxRibbonTabMail").Visible)
+        CollectionAssert.Contains(Part(Of ADXRibbonTab)(addin, "AdxRibbonTabMail").Buttons(), Part(Of ADXRibbonButton)(addin, "AdxRibbonButtonConfigurations"))
     End Sub
 
     <Test>
@@ -167,7 +158,7 @@ Public Class StartTests
             {Outlook.OlNavigationModuleType.olModuleMail, {True, True, False, False}}}
         For Each kv In shown
             app.ActiveExplorer().SelectModule(kv.Key)
-            Assert.AreEqual(kv.Value, tabs.Select(Function(t) Part(Of ADXRibbonTab)(t).Visible), kv.Key.ToString())
+            Assert.AreEqual(kv.Value, tabs.Select(Function(t) Part(Of ADXRibbonTab)(addin, t).Visible), kv.Key.ToString())
         Next
     End Sub
 
@@ -178,7 +169,7 @@ Public Class StartTests
     <Test>
     Public Sub AnExceptionInAClickHandlerIsReportedByOnError()
         addin = StartAddin(app)
-        Dim button = Part(Of ADXRibbonButton)("AdxRibbonButtonConfigurations")
+        Dim button = Part(Of ADXRibbonButton)(addin, "AdxRibbonButtonConfigurations")
         AddHandler button.OnClick, AddressOf FailingHandler
         Dim texts = Answer(Sub() button.Click(app.ActiveExplorer()), "OK")
         Assert.AreEqual(1, texts.Count)
