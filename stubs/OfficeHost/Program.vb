@@ -32,6 +32,54 @@ Public Module Program
         Public Waited As Boolean
     End Class
 
+    ''' <summary>
+    ''' The UI thread's synchronization context: what is posted to it runs on the UI thread, in order,
+    ''' as with WinForms' own. Under Mono a WCF call made on the UI thread waits for a reply that the
+    ''' HTTP stack may post to that same thread; so, unlike WinForms', it also runs what is posted to
+    ''' it while the UI thread waits (Mono's WaitHandle.WaitOne calls Wait when it is set up so).
+    ''' </summary>
+    Private Class UIContext
+        Inherits SynchronizationContext
+
+        Private ReadOnly posted As New Concurrent.ConcurrentQueue(Of Action)
+
+        Public Sub New()
+            SetWaitNotificationRequired()
+        End Sub
+
+        Public Overrides Sub Post(d As SendOrPostCallback, state As Object)
+            posted.Enqueue(Sub() d(state))
+            ui.BeginInvoke(New MethodInvoker(AddressOf RunPosted))
+        End Sub
+
+        Public Overrides Sub Send(d As SendOrPostCallback, state As Object)
+            If ui.InvokeRequired Then ui.Invoke(d, state) Else d(state)
+        End Sub
+
+        Public Overrides Function CreateCopy() As SynchronizationContext
+            Return Me
+        End Function
+
+        ''' <summary>Runs the oldest posted action, unless a wait ran it already.</summary>
+        Private Sub RunPosted()
+            Dim action As Action = Nothing
+            If posted.TryDequeue(action) Then action()
+        End Sub
+
+        Public Overrides Function Wait(waitHandles As IntPtr(), waitAll As Boolean, millisecondsTimeout As Integer) As Integer
+            Dim until = Environment.TickCount + millisecondsTimeout
+            Do
+                Dim action As Action = Nothing
+                Do While posted.TryDequeue(action)
+                    action()
+                Loop
+                Dim slice = If(millisecondsTimeout = Timeout.Infinite, 10, Math.Max(0, Math.Min(10, until - Environment.TickCount)))
+                Dim result = WaitHelper(waitHandles, waitAll, slice)
+                If result <> WaitHandle.WaitTimeout OrElse (millisecondsTimeout <> Timeout.Infinite AndAlso Environment.TickCount - until >= 0) Then Return result
+            Loop
+        End Function
+    End Class
+
     <STAThread>
     Public Function Main(args As String()) As Integer
         Dim here = AppDomain.CurrentDomain.BaseDirectory
@@ -65,12 +113,12 @@ Public Module Program
             Return 1
         End Try
 
-        ' Under Mono a WCF call made on a thread with the WinForms synchronization context can wait
-        ' out its whole sendTimeout: the HTTP stack posts its reply to the thread blocked in the call.
+        ' As in Office, the UI thread has a synchronization context that posts to it (the add-in's
+        ' workers report back there): the host's own UIContext rather than WinForms'.
         WindowsFormsSynchronizationContext.AutoInstall = False
-        SynchronizationContext.SetSynchronizationContext(Nothing)
         ui = New Control()
         Dim handle = ui.Handle ' made now, so that the reader thread can post to it from the start
+        SynchronizationContext.SetSynchronizationContext(New UIContext())
         ' Loading the add-in: the module, then its host application; startup is the first command.
         addin = New RaldaRia.AddinModule()
         addin.HostApplication = host
