@@ -26,6 +26,14 @@ Public Class GaltaRioRulesTests
     End Sub
 
     <Test>
+    Public Sub EverySettingOfTheLibraryIsRegistered()
+        Dim settings = GetType(GaltaRio.Context).Assembly.GetType("GaltaRio.My.MySettings").GetProperty("Default").GetValue(Nothing)
+        For Each p In settings.GetType().GetProperties().Where(Function(x) Not x.GetGetMethod().IsStatic AndAlso x.DeclaringType Is settings.GetType())
+            Assert.DoesNotThrow(Sub() p.GetValue(settings), p.Name)
+        Next
+    End Sub
+
+    <Test>
     Public Sub DtValidNeedsRowsUnlessToldOtherwise()
         Dim dt As New DataTable
         dt.Columns.Add("Name")

@@ -69,6 +69,12 @@ Public Class OutlookActionsTests
         Dim added = Files("101").Skip(before).Single()
         Assert.AreEqual({"Envio do orçamento.msg", "0"}, {added("FileName"), added("MainFile").ToString()})
         Assert.AreEqual("15", ListDocs("101").Tables(0).Rows(0)("DocStatusTypeID").ToString())
+        ' The watcher waits for its document's mail: another mail landing first leaves it connected.
+        Dim watcher As New SendExistingDocument(addin) With {.DocId = "101"}
+        Dim sent = app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderSentMail)
+        watcher.ConnectTo(sent, True)
+        sent.Items.Add(NewMail(app, "Outro assunto"))
+        Assert.IsTrue(watcher.IsConnected)
     End Sub
 
     <Test>

@@ -29,10 +29,8 @@ Public Class OutlookJobsTests
     <SetUp>
     Public Sub NewMailboxAndAddin()
         app = NewMailbox()
-        ' The seed's folder Inbox\Faturas, which the add-in watches, and one to configure.
-        For Each name In {"Faturas", "Projetos"}
-            app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox).Folders.Add(name)
-        Next
+        ' The seed's folder Inbox\Faturas, which the add-in watches.
+        app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox).Folders.Add("Faturas")
         addin = StartAddin(app)
     End Sub
 
@@ -80,6 +78,10 @@ Public Class OutlookJobsTests
         Dim mail = ReceivedMail(app, "Pedido de amostras")
         app.ActiveExplorer().SelectItems(mail)
         Assert.IsEmpty(Click("AdxRibbonButtonIncoming", app.ActiveExplorer()))
+        ' The page marks the mail items of the selection, whatever else it holds.
+        Dim contact As Outlook.ContactItem = app.CreateItem(Outlook.OlItemType.olContactItem)
+        contact.Save()
+        app.ActiveExplorer().SelectItems(contact, mail)
         Host(Of NewDocExplorer)().MarkSaved()
         Assert.AreEqual({"True", "", "Belrozo"}, {Prop(mail, "BelrozoControled"), Prop(mail, "BelrozoDocID"), mail.Categories}, "MarkSaved")
         Dim docID = Script(Of NewDocExplorer)().Single()(1)
@@ -88,7 +90,13 @@ Public Class OutlookJobsTests
 
     <Test>
     Public Sub TwoMailsRegisteredOneDocumentEachAreMarkedEachByItsOwnID()
-        Dim mails = {ReceivedMail(app, "Proposta A"), ReceivedMail(app, "Proposta B")}
+        ' In a folder whose name the page's address must carry whole.
+        Dim folder = app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox).Folders.Add("Propostas #2025")
+        Dim mails = {NewMail(app, "Proposta A"), NewMail(app, "Proposta B")}
+        For Each m In mails
+            folder.Items.Add(m)
+        Next
+        app.ActiveExplorer().SelectFolder(folder)
         app.ActiveExplorer().SelectItems(mails)
         Assert.AreEqual({Common.GetResource("Msg_One_Document_Per_Email")}, Click("AdxRibbonButtonOutgoing", app.ActiveExplorer(), "Yes"))
         Dim calls = Script(Of NewDocExplorer)()
@@ -148,7 +156,12 @@ Public Class OutlookJobsTests
         Dim version = Function() Files(replyDoc).Single(Function(f) f("MainFile") = 1)("Version").ToString()
         Dim before = version()
         reply = CType(original, Outlook._MailItem).Reply()
-        Assert.AreEqual(Common.GetResource("Msg_Sucess_Create_Version"), Answer(AddressOf reply.Send, Common.GetResource("Yes"), "OK").Last())
+        Assert.AreEqual(Common.GetResource("Msg_Sucess_Create_Version"), Answer(AddressOf reply.Send, Common.GetResource("Label_Save_Answer"), Common.GetResource("Yes"), "OK").Last())
+        Assert.AreNotEqual(before, version())
+        ' Yes was kept on the original: the next reply is a new version without asking.
+        before = version()
+        reply = CType(original, Outlook._MailItem).Reply()
+        Assert.AreEqual({Common.GetResource("Msg_Sucess_Create_Version")}, Answer(AddressOf reply.Send, "OK"))
         Assert.AreNotEqual(before, version())
     End Sub
 
@@ -169,10 +182,17 @@ Public Class OutlookJobsTests
 
     <Test>
     Public Sub AFolderSetFromItsContextMenuRegistersMailArrivingAfterRefresh()
-        Dim projetos = app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox).Folders("Projetos")
+        ' A name with & and #, which the page's address must carry whole.
+        Dim projetos = app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox).Folders.Add("Obras & Projetos #2")
         Assert.IsEmpty(Click("AdxRibbonButtonFolder", projetos))
         Dim folders As DataSet = Svc("ListEmailFolders")
-        Assert.IsTrue(folders.Tables(0).Rows.Cast(Of DataRow)().Any(Function(r) r("FolderID") = projetos.EntryID), "stored on the server")
+        Assert.IsTrue(folders.Tables(0).Rows.Cast(Of DataRow)().Any(Function(r) r("FolderID") = projetos.EntryID AndAlso r("FolderPath") = projetos.FullFolderPath), "stored on the server")
+        ' A mailbox without the seed's Inbox\Faturas still watches this one, from the start and after Refresh.
+        StopAddin(addin)
+        app = NewMailbox()
+        projetos = app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox).Folders.Add("Obras & Projetos #2")
+        addin = StartAddin(app)
+        Assert.AreEqual(1, addin.CreateDocByRegisterTemplateEvents.Count, "watched from the start")
         Assert.IsEmpty(Click("AdxRibbonButtonConfigurations", app.ActiveExplorer()))
         Dim form = Windows.Forms.Application.OpenForms.OfType(Of Configurations)().Single()
         Assert.IsEmpty(Answer(AddressOf CType(Ctl(form, "BtRefresh"), Button).PerformClick))

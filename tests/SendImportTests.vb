@@ -215,6 +215,35 @@ Public Class SendImportTests
     End Sub
 
     <Test>
+    Public Sub ImportsReportAFailureAndStayOpen()
+        Dim app = NewMailbox()
+        addin = StartAddin(app)
+        ' A contact with the server's id but without its edit date fails to update: shown, not done.
+        Dim old As Outlook.ContactItem = app.CreateItem(Outlook.OlItemType.olContactItem)
+        old.UserProperties.Add("BelroZoContactID", Outlook.OlUserPropertyType.olNumber).Value = "1"
+        old.Save()
+        Part(Of ADXRibbonButton)(addin, "AdxRibbonButtonImporteContacts").Click(app.ActiveExplorer())
+        Dim contacts = Windows.Forms.Application.OpenForms.OfType(Of ImportContacts)().Single(Function(f) f.Visible)
+        Assert.AreEqual(1, Finish(contacts, "OK").Count)
+        Assert.IsFalse(contacts.IsDisposed Or Ctl(contacts, "Label1").Text = Common.GetResource("Label_Operation_Succeeded"))
+        ' The server goes away after the sign-in: nothing is imported and the form stays on the connection error.
+        Dim forms As Form() = {New ImportContacts With {.HostApplicationTypeName = "Outlook", .HostApplication = app},
+                               New ImportTasks With {.HostApplicationTypeName = "Outlook", .HostApplication = app}}
+        Belrozo.StopServer()
+        Try
+            For Each form In forms
+                CallByName(form, "Start", CallType.Method)
+                form.Show()
+                Assert.IsEmpty(Finish(form), form.Name)
+                Assert.AreEqual(Common.GetResource("Error_Connect_Server"), Ctl(form, "Label1").Text, form.Name)
+                Assert.IsFalse(form.IsDisposed, form.Name)
+            Next
+        Finally
+            Belrozo.Start()
+        End Try
+    End Sub
+
+    <Test>
     Public Sub ContactSyncSettingsOpenForTheSignedInUserAndClosingHidesThem()
         Dim app = NewMailbox()
         addin = StartAddin(app)

@@ -28,7 +28,7 @@ Public Class ServicesTests
     End Sub
 
     <Test>
-    Public Sub LibraryApplicationVarsAreTypedAndLoadedOnce()
+    Public Sub ApplicationVarsAreTypedLoadedOnceAndAgainAfterAFailedLoad()
         GetType(GR.Context).Assembly.GetType("GaltaRio.Common").GetField("ColApplicationVars").SetValue(Nothing, Nothing)
         Assert.AreEqual(4, GR.BelroZoFunctions.Application("ReplyEmailDocTypeID"))
         Assert.IsInstanceOf(Of Integer)(GR.BelroZoFunctions.Application("AlertUserToRegisterEmailOnSent"))
@@ -38,9 +38,16 @@ Public Class ServicesTests
         Belrozo.SetValue("belrozourl", "http://127.0.0.1:9")
         Try
             Assert.AreEqual(4, GR.BelroZoFunctions.Application("ReplyEmailDocTypeID"))
+            Assert.IsNull(GR.BelroZoFunctions.Application("NoSuchVariable"))
+            ' A first load that fails is tried again on the next call, in the library and in the add-in.
+            GetType(GR.Context).Assembly.GetType("GaltaRio.Common").GetField("ColApplicationVars").SetValue(Nothing, Nothing)
+            Common.ColApplicationVars = Nothing
+            Assert.IsNull(GR.BelroZoFunctions.Application("ReplyEmailDocTypeID"))
+            Assert.IsNull(BelroZoFunctions.Application("ReplyEmailDocTypeID"))
         Finally
             Belrozo.SetValue("belrozourl", Belrozo.Url)
         End Try
+        Assert.AreEqual({4, 4}, {GR.BelroZoFunctions.Application("ReplyEmailDocTypeID"), BelroZoFunctions.Application("ReplyEmailDocTypeID")})
     End Sub
 
     <Test>

@@ -116,6 +116,21 @@ Public Class StartTests
         Dim rebuilt = form.CreateDocByRegisterTemplateEvents.Single()
         Assert.IsTrue(rebuilt IsNot watcher AndAlso rebuilt.IsConnected, "a new watcher for Inbox\Faturas")
         Assert.IsTrue(form.CustomEmailEvents IsNot Nothing AndAlso form.CustomEmailEvents IsNot tracking, "new reply tracking")
+        ' A user without e-mail folders (rui) keeps reply tracking too. The add-in's Services keep
+        ' the context they started with, so that one signs in as rui.
+        Dim services As GaltaRio.Context = GetType(AddinModule).Assembly.GetType("RaldaRia.Services").GetField("_clsContext", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        StopAddin(addin)
+        Belrozo.SetValue("username", "rui")
+        Try
+            Assert.IsTrue(services.Login())
+            addin = StartAddin(app)
+            form = OpenConfigurations()
+            Assert.IsEmpty(Answer(AddressOf CType(Ctl(form, "BtRefresh"), Button).PerformClick))
+            Assert.IsNotNull(form.CustomEmailEvents, "reply tracking without folders")
+        Finally
+            Belrozo.SetValue("username", "ana")
+            Assert.IsTrue(services.Login())
+        End Try
     End Sub
 
     <Test>

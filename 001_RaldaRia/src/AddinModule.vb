@@ -148,8 +148,8 @@ Public Class AddinModule
     End Sub
 
     ''' <summary>
-    ''' Any failure while preparing or showing the inspector form is reported to the user as the
-    ''' mail already having been sent.
+    ''' Any failure while preparing or showing the inspector form is logged and reported to the
+    ''' user as the mail already having been sent.
     ''' </summary>
     Private Sub NewDocInspector(ByVal docsubtype As Common.DocSubTypes)
         Try
@@ -165,6 +165,7 @@ Public Class AddinModule
             formEdit.ShowForm(docsubtype)
 
         Catch ex As Exception
+            BelroZoFunctions.ErrorLog(ex, "NewDocInspector")
             MsgBox(Common.GetResource("Msg_Email_Already_Been_sent"), , "Belrozo")
         End Try
     End Sub
@@ -371,7 +372,7 @@ Public Class AddinModule
                 Dim frm As New SendExistingDocument(Me)
                 frm.DocId = EmailActions.GetUserProperty(nItem, "DocID")
                 Try
-                    Common.MarkControledID(nItem, docId)
+                    Common.MarkControledID(nItem, frm.DocId)
                     sendEmail = nItem.SaveSentMessageFolder
                     frm.ConnectTo(sendEmail, True)
                 Catch ex As Exception
@@ -382,7 +383,7 @@ Public Class AddinModule
                 frm.DocId = EmailActions.GetUserProperty(nItem, "DocID")
                 frm.FileID = EmailActions.GetUserProperty(nItem, "FileID")
                 Try
-                    Common.MarkControledID(nItem, docId)
+                    Common.MarkControledID(nItem, frm.DocId)
                     sendEmail = nItem.SaveSentMessageFolder
                     frm.ConnectTo(sendEmail, True)
                 Catch ex As Exception
@@ -485,9 +486,14 @@ Public Class AddinModule
             Dim createDocByRegisterTemplate As CreateDocByRegisterTemplate = Nothing
             Dim folder As Outlook.MAPIFolder = Nothing
             For Each row As DataRow In ds.Tables(0).Rows
-                ' If this call throws, the loop ends there and the remaining folders get no
-                ' watcher. The error is logged below.
-                folder = OutlookApp.Session.GetFolderFromID(row("FolderID"), row("StoreID"))
+                ' A folder that can't be found is logged and skipped; the others still get their
+                ' watcher.
+                Try
+                    folder = OutlookApp.Session.GetFolderFromID(row("FolderID"), row("StoreID"))
+                Catch ex As Exception
+                    BelroZoFunctions.ErrorLog(ex, "AddinStartupComplete")
+                    Continue For
+                End Try
                 If folder Is Nothing Then Continue For
 
                 createDocByRegisterTemplate = New CreateDocByRegisterTemplate(Me, HostApplication)

@@ -259,32 +259,33 @@ Public Module AutoRegister
 
 
             ' The dialog is shown only when no answer is stored on the original email under this
-            ' property.
-            If String.IsNullOrEmpty(RaldaRia.OutlookActions.EmailActions.GetUserProperty(originalMailItem, "BelrozoOriginalEmailRegisterEmailResult")) Then
+            ' property; a stored answer stands for the user's.
+            Dim storedResult As String = RaldaRia.OutlookActions.EmailActions.GetUserProperty(originalMailItem, "BelrozoOriginalEmailRegisterEmailResult")
 
-                'Obtain the original email document info
-                dsDoc = Services.ListDocs(originalEmailDocID, False, False, False, False, True, False, False, True)
-                If Not BelroZoFunctions.DsValid(dsDoc) Then
-                    Return -1
-                End If
+            'Obtain the original email document info
+            dsDoc = Services.ListDocs(originalEmailDocID, False, False, False, False, True, False, False, True)
+            If Not BelroZoFunctions.DsValid(dsDoc) Then
+                Return -1
+            End If
 
-                'Obtain the doc associations to another docs. Get possible reply email docs associated to the main email
-                dsDocAssoc = Services.ListDocAssociations(originalEmailDocID, True)
-                ' Associations are optional. With none, rowReplyDoc stays Nothing and a new
-                ' document is created. Only the first association of the reply type is used.
-                If BelroZoFunctions.DsValid(dsDocAssoc) Then
-                    'get reply email documents associated to the main email
-                    rowReplyDoc = (From row As System.Data.DataRow In dsDocAssoc.Tables(0).Rows Where row("DocTypeID").ToString() = BelroZoFunctions.Application("ReplyEmailDocTypeID") Select row).FirstOrDefault()
-                End If
+            'Obtain the doc associations to another docs. Get possible reply email docs associated to the main email
+            dsDocAssoc = Services.ListDocAssociations(originalEmailDocID, True)
+            ' Associations are optional. With none, rowReplyDoc stays Nothing and a new
+            ' document is created. Only the first association of the reply type is used.
+            If BelroZoFunctions.DsValid(dsDocAssoc) Then
+                'get reply email documents associated to the main email
+                rowReplyDoc = (From row As System.Data.DataRow In dsDocAssoc.Tables(0).Rows Where row("DocTypeID").ToString() = BelroZoFunctions.Application("ReplyEmailDocTypeID") Select row).FirstOrDefault()
+            End If
 
-                'ask for user confirmation to create a document or create a new version to an existing document
-                msgBox = New MsgBoxRegisterReplyEmail With {
-                .DocumentNumber = dsDoc.Tables(0).Rows(0)("DocNumber"),
-                .DocumentSubject = dsDoc.Tables(0).Rows(0)("Subject"),
-                .ReplyDocumentNumber = If(rowReplyDoc IsNot Nothing, rowReplyDoc("DocNumber").ToString(), ""),
-                .ReplyDocumentMainFileName = If(rowReplyDoc IsNot Nothing AndAlso rowReplyDoc("MainFileExtension").ToString() = ".msg", rowReplyDoc("MainFileName").ToString(), "")
+            'ask for user confirmation to create a document or create a new version to an existing document
+            msgBox = New MsgBoxRegisterReplyEmail With {
+            .DocumentNumber = dsDoc.Tables(0).Rows(0)("DocNumber"),
+            .DocumentSubject = dsDoc.Tables(0).Rows(0)("Subject"),
+            .ReplyDocumentNumber = If(rowReplyDoc IsNot Nothing, rowReplyDoc("DocNumber").ToString(), ""),
+            .ReplyDocumentMainFileName = If(rowReplyDoc IsNot Nothing AndAlso rowReplyDoc("MainFileExtension").ToString() = ".msg", rowReplyDoc("MainFileName").ToString(), "")
             }
 
+            If String.IsNullOrEmpty(storedResult) Then
                 ' Modal; Result and SaveResult are read after it closes.
                 msgBox.ShowDialog()
 
@@ -300,11 +301,11 @@ Public Module AutoRegister
                         }, False
                     )
                 End If
-
+            Else
+                msgBox.Result = [Enum].Parse(GetType(MsgBoxRegisterReplyEmail.MsxBoxReplyResult), storedResult)
             End If
 
-            ' msgBox is created only inside the block above, so when a stored answer exists the
-            ' call ends here with -1.
+            ' msgBox holds the answer, given now or stored before.
             If msgBox Is Nothing Then
                 Return -1
             End If

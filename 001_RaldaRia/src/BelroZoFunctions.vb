@@ -10,11 +10,11 @@ Public Module BelroZoFunctions
 
     Public Function ParseEmailSubjectToFileName(ByVal subject As String, ByVal fileExtension As String) As String
         ' The text after the last dot counts as an extension. "Offer 2.5" with "msg" becomes
-        ' "Offer 2.msg". Replace removes every occurrence of that text, so "Notes.txt.txt"
-        ' becomes "Notes.msg". The extension is passed without a leading dot.
+        ' "Offer 2.msg". Only that last extension goes, so "Notes.txt.txt" becomes "Notes.txt.msg".
+        ' The extension is passed without a leading dot.
         Dim result As String = Helpers.FileSystem.CreateValidFileName(subject, False)
         If System.IO.Path.HasExtension(result) Then
-            result = result.Replace(System.IO.Path.GetExtension(result), "")
+            result = result.Remove(result.Length - System.IO.Path.GetExtension(result).Length)
         End If
 
         result = result & "." & fileExtension
@@ -45,8 +45,7 @@ Public Module BelroZoFunctions
     End Function
 
     ''' <summary>
-    ''' The assignment replaces all existing categories. Every error is swallowed, so a failed
-    ''' save or add leaves no trace.
+    ''' The assignment replaces all existing categories. An error is logged, not raised.
     ''' </summary>
     Public Sub SetMailProperty(ByVal mailItem As OL.MailItem, ByVal prop As MailProperty, Optional ByVal includeCategory As Boolean = True)
         If mailItem Is Nothing OrElse prop Is Nothing Then
@@ -67,7 +66,7 @@ Public Module BelroZoFunctions
             End If
             mailItem.Save()
         Catch ex As Exception
-            ' Ignore
+            ErrorLog(ex, ClassName & " - SetMailProperty")
         End Try
     End Sub
 
@@ -101,15 +100,15 @@ Public Module BelroZoFunctions
                 End If
             End If
         Catch ex As Exception
-            ' Ignore
+            ErrorLog(ex, ClassName & " - SetMailPropertyDocID")
         End Try
     End Sub
 
     ''' <summary>
-    ''' All variables are loaded once and cached. The collection is created before the service
-    ''' call, so a failed or empty load is never retried and every key then returns Nothing. A
-    ''' duplicate name or a non-numeric "integer" value throws inside the loop, which leaves the
-    ''' later rows unloaded. Collection keys compare case-insensitively.
+    ''' All variables are loaded once and cached. A failed or empty load returns Nothing and is
+    ''' tried again on the next call. A duplicate name or a non-numeric "integer" value throws
+    ''' inside the loop, which leaves the later rows unloaded. Collection keys compare
+    ''' case-insensitively.
     ''' </summary>
     Public Function Application(ByVal Key As String) As Object
         Try
@@ -137,6 +136,7 @@ Public Module BelroZoFunctions
         End Try
 
         If ColApplicationVars.Count = 0 Then
+            ColApplicationVars = Nothing
             Return Nothing
         Else
             If Not ColApplicationVars.Contains(Key) Then
@@ -160,7 +160,7 @@ Public Module BelroZoFunctions
         If GetContext.Login(Nothing, True) Then
             ds = Services.ListDocs(DocID, False, False, False, False, False, False, False, True)
             If BelroZoFunctions.DsValid(ds) Then
-                strDocNumber = ds.Tables(0).Rows(0)("DocNumber")
+                strDocNumber = ds.Tables(0).Rows(0)("DocNumber").ToString()
                 If String.IsNullOrEmpty(strDocNumber) Then
                     Return -1
                 End If

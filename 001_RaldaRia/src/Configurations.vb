@@ -91,17 +91,23 @@ Public Class Configurations
         End If
         If GetContext().Login(2, False) Then
             Try
+                If Not String.IsNullOrEmpty(CStr(Application("ReplyEmailDocTypeID"))) Then CustomEmailEvents = New OriginalEmailEvents(AdxModule)
                 Dim ds As DataSet = ListEmailFolders()
-                ' With no valid folder list the handler leaves after every connection has been
-                ' removed, and none are rebuilt.
+                ' With no valid folder list the handler leaves after every folder connection has
+                ' been removed, and none are rebuilt.
                 If Not DsValid(ds) Then Exit Sub
                 CreateDocByRegisterTemplateEvents = New List(Of CreateDocByRegisterTemplate)
                 Dim CreateByRegister As CreateDocByRegisterTemplate = Nothing
                 Dim outlookFolder As Outlook.MAPIFolder = Nothing
-                ' An exception here ends the loop; watchers already added stay in the list and the
-                ' success message is not shown.
+                ' A folder that can't be found is logged and skipped; the others still get their
+                ' watcher.
                 For Each dt As Object In ds.Tables(0).Rows
-                    outlookFolder = OutlookApp.Session.GetFolderFromID(CStr(dt("FolderID")), dt("StoreID"))
+                    Try
+                        outlookFolder = OutlookApp.Session.GetFolderFromID(CStr(dt("FolderID")), dt("StoreID"))
+                    Catch ex As Exception
+                        ErrorLog(ex, "Configurations - Refresh")
+                        Continue For
+                    End Try
                     ' Only folders that Outlook resolves get a watcher.
                     If outlookFolder IsNot Nothing Then
                         CreateByRegister = New CreateDocByRegisterTemplate(AdxModule, HostApplication)
@@ -110,7 +116,6 @@ Public Class Configurations
                         CreateDocByRegisterTemplateEvents.Add(CreateByRegister)
                     End If
                 Next
-                If Not String.IsNullOrEmpty(CStr(Application("ReplyEmailDocTypeID"))) Then CustomEmailEvents = New OriginalEmailEvents(AdxModule)
                 lblMessage.Text = "Ligações atualizadas com sucesso"
             Catch ex As Exception
                 ErrorLog(ex, "Configurations - Refresh")

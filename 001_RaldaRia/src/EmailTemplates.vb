@@ -50,12 +50,12 @@ Public Class EmailTemplates
 
         Dim ostapp As Outlook.Application = CType(HostApplication, Outlook.Application)
 
-        ' Leaving here skips browser initialization, so no page is loaded.
-        If ostapp Is Nothing Then Exit Sub
+        ' Without a mail there is no page to load, so the window closes.
+        If ostapp Is Nothing Then Me.Close() : Exit Sub
         Dim olobj As Object = ostapp.ActiveInspector.CurrentItem
 
         MailItem = TryCast(olobj, Outlook.MailItem)
-        If MailItem Is Nothing Then Exit Sub
+        If MailItem Is Nothing Then Me.Close() : Exit Sub
 
         ' WebView2=1 tells the page it is hosted in WebView2 rather than WebBrowser.
         URL = GetBelrozoUrl() & "/PluginsOffice/OutlookEmailTemplates.aspx?userid=" & UrlToken.GetEncryptUserID(GetContext().UserID) & "&lang=" & GetContext().LanguageKey & "&WebView2=" & If(SupportsWebview2, "1", "0")

@@ -68,7 +68,7 @@ Public Class FolderConfig
             "&OutlookFolder=1" +
             "&OutlookStoreID=" + StoreID +
             "&OutlookFolderID=" + FolderID +
-            "&OutlookFolderPath=" + FolderPath
+            "&OutlookFolderPath=" + Uri.EscapeDataString(FolderPath)
         If SupportsWebview2 Then
             ' URL is already built, so the initialization-completed handler can navigate to it.
             Await WebViewer2.InitializeAsyncTask(WebViewer, "Belrozo_OutlookFolders")

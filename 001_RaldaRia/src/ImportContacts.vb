@@ -63,7 +63,8 @@ Public Class ImportContacts
                 ProgressBar1.Style = ProgressBarStyle.Continuous
             End If
 
-            BackgroundWorker1.RunWorkerAsync()
+            ' Without the contacts table the form stays open on the connection error.
+            If DsValid(ds, False) Then BackgroundWorker1.RunWorkerAsync()
         Else
             MessageBox.Show(GetResource("Error_Invalid_Operation") + " " + HostApplicationTypeName, "BelroZo")
         End If
@@ -137,9 +138,9 @@ Public Class ImportContacts
             Next row
 
         Catch exception As Exception
-            ' An exception stops the remaining rows. Because it is caught here, the completed
-            ' handler takes the success path.
-            MessageBox.Show(exception.Message)
+            ' An exception stops the remaining rows. It is thrown on, so the completed handler
+            ' shows it and the form stays open.
+            Throw
         End Try
 
     End Sub

@@ -35,8 +35,8 @@ Public Class ImportTasks
 	Dim _resultErrorMessage As String
 	Dim ds As DataSet
 	''' <summary>
-	''' The progress bar is set up only when the data set is valid. The worker is started either
-	''' way.
+	''' The progress bar is set up only when the data set is valid. The worker is started only
+	''' when the task table came back, else the form stays open on the connection error.
 	''' </summary>
 	Public Sub Start()
 		Label1.Text = GetResource("Error_Connect_Server")
@@ -55,7 +55,7 @@ Public Class ImportTasks
 				ProgressBar1.Step = 1
 				ProgressBar1.Style = ProgressBarStyle.Continuous
 			End If
-			BackgroundWorker1.RunWorkerAsync()
+			If DsValid(ds, False) Then BackgroundWorker1.RunWorkerAsync()
 		Else
 			System.Windows.Forms.MessageBox.Show(GetResource("Error_Invalid_Operation") & " " & HostApplicationTypeName, "BelroZo")
 		End If
@@ -129,7 +129,8 @@ Public Class ImportTasks
 		Next
 
 		Catch ex As Exception
-			MessageBox.Show(ex.Message)
+			' Thrown on, so the completed handler shows it instead of the success.
+			Throw
 		End Try
 
 	End Sub

@@ -36,7 +36,7 @@ Public Class NewDocExplorer
                 ' The first saved email always goes in assocFileID, and WebView2=1 or 0 tells the
                 ' page which host control loaded it.
                 URL = GetBelrozoUrl() & "/App_Folder/Docs/FileScanner.aspx?userid=" & Helpers.UrlToken.GetEncryptUserID(GetContext.UserID) & "&lang=" & GetContext.LanguageKey & queryString & "&callbackExternal=2&WebView2=" & If(SupportsWebview2, "1", "0") & "&assocFileID=" & ItemIDs(0)
-                If Folder IsNot Nothing Then URL = URL & "&OutlookFolder=0&OutlookStoreID=" & Folder.StoreID & "&OutlookFolderID=" & Folder.EntryID & "&OutlookFolderPath=" & Folder.FolderPath
+                If Folder IsNot Nothing Then URL = URL & "&OutlookFolder=0&OutlookStoreID=" & Folder.StoreID & "&OutlookFolderID=" & Folder.EntryID & "&OutlookFolderPath=" & Uri.EscapeDataString(Folder.FolderPath)
                 If ItemIDs.Count > 1 Then
                     ' The first ID is removed so it is not repeated: IDs 5, 7, 9 give
                     ' assocFileID=5 and assocFilesID=7,9.

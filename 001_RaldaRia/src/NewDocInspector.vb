@@ -35,7 +35,7 @@ Public Class NewDocInspector
                 ' Only the first saved email is passed and any further IDs are not sent.
                 ' callbackExternal is 1 here and 2 in the explorer pane.
                 Dim URL = GetBelrozoUrl() & "/App_Folder/Docs/FileScanner.aspx?userid=" & Helpers.UrlToken.GetEncryptUserID(GetContext.UserID) & "&lang=" & GetContext.LanguageKey & queryString & "&callbackExternal=1&WebView2=" & If(SupportsWebview2, "1", "0") & "&assocFileID=" & ItemIDs(0)
-                If Folder IsNot Nothing Then URL = URL & "&OutlookFolder=0&OutlookStoreID=" & Folder.StoreID & "&OutlookFolderID=" & Folder.EntryID & "&OutlookFolderPath=" & Folder.FolderPath
+                If Folder IsNot Nothing Then URL = URL & "&OutlookFolder=0&OutlookStoreID=" & Folder.StoreID & "&OutlookFolderID=" & Folder.EntryID & "&OutlookFolderPath=" & Uri.EscapeDataString(Folder.FolderPath)
                 If SupportsWebview2 Then
                     WebViewer2.WebNavigate(WebViewer, URL)
                     ' The external functions get this form rather than the host application.

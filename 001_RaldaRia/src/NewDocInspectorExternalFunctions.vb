@@ -22,18 +22,18 @@ Public Class NewDocExplorerExternalFunctions
     Public Sub MarkSaved()
         Dim hostApp As Microsoft.Office.Interop.Outlook.Application = HostApplication
 
-        ' Each selected item is cast to MailItem, so the selection must hold only mail items.
-        For Each item As Microsoft.Office.Interop.Outlook.MailItem In hostApp.ActiveExplorer.Selection
+        ' Only the mail items of the selection are marked.
+        For Each item As Object In hostApp.ActiveExplorer.Selection
             ' An empty ID marks the email as controlled without linking a document.
-            Common.MarkControledID(item, String.Empty)
+            If TypeOf item Is Microsoft.Office.Interop.Outlook.MailItem Then Common.MarkControledID(item, String.Empty)
         Next
     End Sub
 
     Public Sub MarkSavedID(docid As String)
         Dim hostApp As Microsoft.Office.Interop.Outlook.Application = HostApplication
 
-        For Each item As Microsoft.Office.Interop.Outlook.MailItem In hostApp.ActiveExplorer.Selection
-            Common.MarkControledID(item, docid)
+        For Each item As Object In hostApp.ActiveExplorer.Selection
+            If TypeOf item Is Microsoft.Office.Interop.Outlook.MailItem Then Common.MarkControledID(item, docid)
         Next
     End Sub
 

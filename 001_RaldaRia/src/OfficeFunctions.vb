@@ -85,7 +85,7 @@ Public Module OfficeFunctions
 
     ''' <summary>
     ''' Only Integer maps to a number property. Long, Double, Date and Boolean are all typed as
-    ''' string. A custom property whose value reads as "" is added rather than updated. Built-in
+    ''' string. A custom property is added when no property has that name, else updated. Built-in
     ''' names must already exist, and errors here are not caught.
     ''' </summary>
     Public Sub SetCustomProperty(Doc As Object, Name As String, Value As Object, isPropCustom As Boolean)
@@ -106,7 +106,7 @@ Public Module OfficeFunctions
         End Select
 
         If isPropCustom = True Then
-            If GetCustomPropertyValue(Doc, Name) = "" Then
+            If Not Enumerable.Range(1, CountingCustomProperties(Doc)).Any(Function(i) GetCustomPropertyName(Doc, i) = Name) Then
                 ' The arguments are Name, LinkToContent (False), Type, Value and LinkSource
                 ' (Nothing).
                 Doc.CustomDocumentProperties.GetType().InvokeMember("Add", Reflection.BindingFlags.InvokeMethod, Nothing, Doc.CustomDocumentProperties, New Object() {Name, Lin, PropType, Value, MyValue}, Nothing, CultureInfo, Nothing)

@@ -276,9 +276,9 @@ Public Class OutlookItem
             End With
 
         Catch ex As Exception
-            ' A failure after the object was created still returns it partly filled. Only the
-            ' fields set before the failure hold values.
+            ' A failure after the object was created is logged and no item is returned.
             BelroZoFunctions.ErrorLog(ex, "Form NewDocExplorer - SaveItem")
+            outlookItem = Nothing
         Finally
             ' A failed delete is only logged, so an item that was read is still returned.
             Try

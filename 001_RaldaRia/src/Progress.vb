@@ -316,7 +316,7 @@ Public Class Progress
                                     Instance = ds.Tables(0).Rows(0)("DocNumber").ToString() & " - " & ds.Tables(0).Rows(0)("Subject").ToString()
                                 End If
                                 _resultErrorMessage = String.Format(Common.GetResource("Error_Doc_IsClosed"), Name, Instance)
-                                BtCreate.Enabled = False
+                                BtCreate.Invoke(Sub() BtCreate.Enabled = False)
                             Case Else
                                 _resultErrorMessage = BelroZoFunctions.ProcessLoginError(Answer)
                         End Select
@@ -422,6 +422,9 @@ Public Class Progress
                                     EntryID = DateTime.Now.ToString("ddMMyyyyHHmmssff")
                                 End If
 
+                                ' The previous item's copy goes before its name is replaced; Finally
+                                ' deletes the last one.
+                                If tempFileName <> "" AndAlso My.Computer.FileSystem.FileExists(tempFileName) Then My.Computer.FileSystem.DeleteFile(tempFileName)
                                 tempFileName = System.IO.Path.GetTempPath() & EntryID & ".msg"
 
                                 'Save file to disk and add property
@@ -492,6 +495,7 @@ Public Class Progress
                 If Not EmailItem Is Nothing Then
                     'Get temp file to disk with current email 
                     tempFileName = My.Computer.FileSystem.GetTempFileName()
+                    My.Computer.FileSystem.DeleteFile(tempFileName)
                     tempFileName = tempFileName.Replace(".tmp", ".msg")
 
                     'Save file to disk 

@@ -143,6 +143,7 @@ Module Services
         ' A current-user key whose belrozourl is missing or empty is dropped so the machine keys
         ' are tried next. In this late-bound comparison a missing value (Nothing) equals "".
         If key IsNot Nothing AndAlso key.GetValue("belrozourl") = "" Then
+            key.Close()
             key = Nothing
         End If
 
@@ -166,6 +167,7 @@ Module Services
         Else
             MsgBox(Common.GetResource("Error_Reading_Registry_Key"))
         End If
+        If key IsNot Nothing Then key.Close()
 
         Return url
     End Function
@@ -187,6 +189,7 @@ Module Services
         ' Same fallback order as GetBelrozoUrl, but it tests the supportswebview2 value instead of
         ' belrozourl.
         If key IsNot Nothing AndAlso key.GetValue("supportswebview2") = "" Then
+            key.Close()
             key = Nothing
         End If
 
@@ -207,6 +210,7 @@ Module Services
         Else
             MsgBox(Common.GetResource("Error_Reading_Registry_Key"))
         End If
+        If key IsNot Nothing Then key.Close()
 
         ' Only the exact string "1" means supported. Anything else, including a missing value,
         ' gives False.
@@ -273,8 +277,11 @@ Module Services
 
         ' If neither current-user key exists, only the plain-name key is created. The 64 name is
         ' still preferred when both exist.
-        If Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain) Is Nothing AndAlso Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain64) Is Nothing Then
-            Registry.CurrentUser.CreateSubKey(My.Settings.KeyBelrozoDomain)
+        Dim probe As RegistryKey = If(Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain), Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain64))
+        If probe Is Nothing Then
+            Registry.CurrentUser.CreateSubKey(My.Settings.KeyBelrozoDomain).Close()
+        Else
+            probe.Close()
         End If
 
         key = Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain64, True)
@@ -302,6 +309,7 @@ Module Services
         Else
             MsgBox(Common.GetResource("Error_Reading_Registry_Key"))
         End If
+        If key IsNot Nothing Then key.Close()
 
         Return url
 
@@ -324,6 +332,7 @@ Module Services
         ' If neither current-user key exists, nothing is written and no error is raised.
         If Not (key Is Nothing) Then
             key.SetValue("belrozourl", url)
+            key.Close()
         End If
 
     End Sub
@@ -339,8 +348,11 @@ Module Services
         Dim key As RegistryKey = Nothing
         Dim flagUsername As Boolean = False
 
-        If Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain) Is Nothing AndAlso Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain64) Is Nothing Then
-            Registry.CurrentUser.CreateSubKey(My.Settings.KeyBelrozoDomain)
+        Dim probe As RegistryKey = If(Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain), Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain64))
+        If probe Is Nothing Then
+            Registry.CurrentUser.CreateSubKey(My.Settings.KeyBelrozoDomain).Close()
+        Else
+            probe.Close()
         End If
 
         key = Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain64, True)
@@ -367,6 +379,7 @@ Module Services
         Else
             MsgBox(Common.GetResource("Error_Reading_Registry_Key"))
         End If
+        If key IsNot Nothing Then key.Close()
 
         Return username
 
@@ -388,6 +401,7 @@ Module Services
         ' Nothing is written when neither current-user key exists.
         If Not (key Is Nothing) Then
             key.SetValue("username", username)
+            key.Close()
         End If
 
     End Sub
@@ -548,6 +562,7 @@ Module Services
             retCmd = clsWS.SaveOutlookFileToTemporaryArea(authData, New APIAttachments.OutlookItem() With {.FileName = item.FileName, .FileExtension = "msg", .File = item.File, .Subject = item.Subject,
                 .SentDate = item.SentDate, .FromName = item.FromName, .FromAddress = item.FromAddress.Replace("'", ""), .ToName = item.ToName, .ToAddress = item.ToAddress.Replace("'", ""),
                 .FromEmailDocID = item.FromEmailDocID, .EmailStoreID = item.EmailStoreID, .EmailFolderID = item.EmailFolderID, .EmailID = item.EmailID})
+            clsWS.Close()
 
         Catch ex As Exception
 
@@ -579,6 +594,7 @@ Module Services
             retCmd = clsWS.SaveOutlookFileToRegisterArea(authData, New APIAttachments.OutlookItem() With {.FileName = item.FileName, .FileExtension = "msg", .File = item.File, .Subject = item.Subject,
                 .SentDate = item.SentDate, .FromName = item.FromName, .FromAddress = item.FromAddress.Replace("'", ""), .ToName = item.ToName, .ToAddress = item.ToAddress.Replace("'", ""),
                 .FromEmailDocID = item.FromEmailDocID, .EmailStoreID = item.EmailStoreID, .EmailFolderID = item.EmailFolderID, .EmailID = item.EmailID})
+            clsWS.Close()
 
         Catch ex As Exception
 
@@ -614,6 +630,7 @@ Module Services
             Dim authData As New APIDocs.Auth() With {.UserName = clsContext.UserName}
 
             retCmd = clsWS.RegisterEmailReply(authData, MailDocID, EmailFileID, ReplyDocID, ReplyMainFileID, CreateRegister, CheckIn)
+            clsWS.Close()
 
             ' When both flags are set, only the create-document message is shown. A positive
             ' result counts as success.

@@ -48,6 +48,10 @@ Public Module BelroZoFunctions
 			ErrorLog(ex, ClassName & " - Application")
 		End Try
 		If ColApplicationVars.Count = 0 Then
+			' Nothing was loaded: the next call loads again.
+			ColApplicationVars = Nothing
+			Application = Nothing
+		ElseIf Not ColApplicationVars.Contains(Key) Then
 			Application = Nothing
 		Else
 			Application = ColApplicationVars(Key)

@@ -155,8 +155,11 @@ Public Class Context
 		Dim BelrozoUsername As String = ""
 		Dim RegKey As RegistryKey = Nothing
 		Dim exist As Boolean = False
-		If (Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain) Is Nothing) AndAlso (Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain64) Is Nothing) Then
-			Registry.CurrentUser.CreateSubKey(My.Settings.KeyBelrozoDomain)
+		Dim probe As RegistryKey = If(Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain), Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain64))
+		If probe Is Nothing Then
+			Registry.CurrentUser.CreateSubKey(My.Settings.KeyBelrozoDomain).Close()
+		Else
+			probe.Close()
 		End If
 
 		RegKey = Registry.CurrentUser.OpenSubKey(My.Settings.KeyBelrozoDomain64, True)
@@ -179,6 +182,7 @@ Public Class Context
 		Else
 			MsgBox(Common.GetResource("Error_Reading_Registry_Key"))
 		End If
+		If RegKey IsNot Nothing Then RegKey.Close()
 
 		Return BelrozoUsername
 	End Function

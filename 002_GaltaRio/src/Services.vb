@@ -48,6 +48,7 @@ Module Services
 		End If
 
 		If RegKey IsNot Nothing AndAlso RegKey.GetValue("belrozourl") = "" Then
+			RegKey.Close()
 			RegKey = Nothing
 		End If
 
@@ -66,6 +67,7 @@ Module Services
 		Else
 			MsgBox(Common.GetResource("Error_Reading_Registry_Key"))
 		End If
+		If RegKey IsNot Nothing Then RegKey.Close()
 		Return BelrozoURL
 	End Function
 

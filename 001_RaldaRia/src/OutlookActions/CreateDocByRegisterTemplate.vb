@@ -41,7 +41,7 @@ Namespace OutlookActions
                 Dim form As New NewDocTemplate With {.HostApplication = HostApplication}
                 form.URL = GetBelrozoUrl() & "/App_Folder/Docs/FileScanner.aspx?userid=" & Helpers.UrlToken.GetEncryptUserID(GetContext.UserID) & "&lang=" & GetContext.LanguageKey &
                     "&WebView2=" & If(GetSupportsWebView2(), "1", "0") & "&OutlookFolder=1&OutlookStoreID=" & folder.StoreID & "&OutlookFolderID=" & folder.EntryID &
-                    "&OutlookFolderPath=" & folder.FolderPath & "&assocFileID=" & itemID
+                    "&OutlookFolderPath=" & Uri.EscapeDataString(folder.FolderPath) & "&assocFileID=" & itemID
                 form.Show()
             Catch ex As Exception
                 BelroZoFunctions.ErrorLog(ex, "OutlookActions.CreateDocByRegisterTemplate.Tick")

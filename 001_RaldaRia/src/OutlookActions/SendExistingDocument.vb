@@ -81,15 +81,17 @@ Namespace OutlookActions
                 Return
             End If
 
+            Dim isDocumentMail As Boolean = False
             Try
                 Dim m As Outlook.MailItem = item
                 ' Check if this is a Belrozo email
                 Dim id As String = EmailActions.GetUserProperty(m, "DocID")
-                ' Return inside the Try still runs Finally, so an item for another document also
-                ' ends the subscription.
+                ' An item for another document leaves the subscription in place for this
+                ' document's mail.
                 If String.IsNullOrEmpty(id) OrElse id <> DocId Then
                     Return
                 End If
+                isDocumentMail = True
 
                 ' Status entry
                 If EmailActions.SaveSentStatus(m, DocId) < 0 Then
@@ -108,7 +110,7 @@ Namespace OutlookActions
             Catch ex As Exception
                 BelroZoFunctions.ErrorLog(ex, "OutlookActions.SendExistingDocument.ItemAdd")
             Finally
-                RemoveConnection()
+                If isDocumentMail Then RemoveConnection()
             End Try
         End Sub
     End Class

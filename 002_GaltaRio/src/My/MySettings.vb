@@ -67,6 +67,8 @@ Namespace My
 			End Set
 		End Property
 
+		<Global.System.Configuration.UserScopedSettingAttribute(), _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>
 		Public Property SoapExceptionTimeOut() As Integer
 			Get
 				Return CInt(Me("SoapExceptionTimeOut"))
@@ -77,6 +79,8 @@ Namespace My
 		End Property
 
 
+		<Global.System.Configuration.UserScopedSettingAttribute(), _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>
 		Public Property Mode() As String
 			Get
 				Return CStr(Me("Mode"))
