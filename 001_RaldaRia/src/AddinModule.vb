@@ -335,7 +335,8 @@ Public Class AddinModule
                 End If
             End If
 
-            ' The alert fires only when neither the pane nor the reply path produced a document.
+            ' The alert fires when the pane produced no document and the reply path was not taken
+            ' or failed (0); a declined reply (-1) goes out without it.
             ' Answering No cancels the send.
             If BelroZoFunctions.Application("AlertUserToRegisterEmailOnSent") = 1 AndAlso docId = "" AndAlso replyDocTypeDocId = 0 Then
                 If MsgBox(Common.GetResource("Msg_Email_Not_Registered"), vbYesNo, Common.GetResource("Msg_Alert_Email_Log")) = vbNo Then

@@ -214,9 +214,9 @@ Public Module AutoRegister
     Public Function CreateDocReply(HostApplication As Object, mailitem As Microsoft.Office.Interop.Outlook.MailItem, originalEmailDocID As String,
     originalEmailEntryID As String, originalEmailStoreID As String) As Integer
 
-        ' Returns -1 when it stops before registering (wrong host, missing IDs, declined, or temp
-        ' save failed). Otherwise it returns RegisterEmailReply's result, or 0 if an exception is
-        ' caught.
+        ' Returns -1 when it stops before registering (wrong host, missing IDs, no original mail,
+        ' or declined), the new id when registered, and 0 when the registration fails or an
+        ' exception is caught, so the caller's alert still fires.
         If Not TypeOf HostApplication Is Microsoft.Office.Interop.Outlook.Application Then
             Return -1
         End If
@@ -265,7 +265,7 @@ Public Module AutoRegister
             'Obtain the original email document info
             dsDoc = Services.ListDocs(originalEmailDocID, False, False, False, False, True, False, False, True)
             If Not BelroZoFunctions.DsValid(dsDoc) Then
-                Return -1
+                Return 0
             End If
 
             'Obtain the doc associations to another docs. Get possible reply email docs associated to the main email
@@ -322,7 +322,7 @@ Public Module AutoRegister
 
             mailitemtransferido = OutlookItem.Load(mailitem)
             If mailitemtransferido Is Nothing Then
-                Return -1
+                Return 0
             End If
 
             ' A draft may have no sender yet, so the sending account's SMTP address and display
@@ -341,7 +341,7 @@ Public Module AutoRegister
             idTempArea = Services.SaveOutlookFileToTemporaryArea(mailitemtransferido)
             ' A temp-area ID below 1 means the save failed.
             If idTempArea < 1 Then
-                Return -1
+                Return 0
             End If
 
             'If rowReplyDoc is null, create a new doc, else create a new checkin
@@ -362,6 +362,7 @@ Public Module AutoRegister
 
             'new register
             registerid = Services.RegisterEmailReply(originalEmailDocID, CStr(idTempArea), CInt(If(rowReplyDoc IsNot Nothing, rowReplyDoc("DocID").ToString(), 0)), CInt(If(rowReplyDoc IsNot Nothing, rowReplyDoc("MainFileID").ToString(), 0)), createDoc, isNewVersion)
+            If registerid < 0 Then registerid = 0
 
         Catch ex As Exception
             ' A caught error leaves registerid at 0, which is distinct from the -1 early exits.
