@@ -61,7 +61,7 @@ Public Module BelroZoFunctions
 
 	Public Sub ErrorLog(Optional ByVal exception As Object = Nothing, Optional ByVal errorInfo As String = "")
 		Dim sw As StreamWriter = Nothing
-		Dim appPath As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments
+		Dim logFolder As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments
 		Dim LogName As String = ""
 		Dim currentErrorTime As String
 		Dim fullMessage As String = ""
@@ -72,11 +72,11 @@ Public Module BelroZoFunctions
 		End If
 		Try
 			If fullMessage <> "" OrElse errorInfo <> "" Then
-				appPath += "\BelroZoOfficePluginLogs"
-				If IO.Directory.Exists(appPath) = False Then
-					IO.Directory.CreateDirectory(appPath)
+				logFolder += "\BelroZoOfficePluginLogs"
+				If IO.Directory.Exists(logFolder) = False Then
+					IO.Directory.CreateDirectory(logFolder)
 				End If
-				LogName = appPath + "\" + LogName
+				LogName = logFolder + "\" + LogName
 				If IO.File.Exists(LogName) Then
 					sw = New StreamWriter(LogName, True)
 				Else

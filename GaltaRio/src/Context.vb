@@ -125,22 +125,16 @@ Public Class Context
 
 		Dim loginName As String = GetUserNameRegestry()
 		Dim loginPassword As String = "§AD§"
-		Dim validated As Boolean = LoadUserVars(loginName, loginPassword, , timeout)
-
-		If Not validated Then
-			Return False
-		Else
-			Return validated
-		End If
+		Return LoadUserVars(loginName, loginPassword, , timeout)
 
 	End Function
 
-	Public Overloads Shared Function GetUserNameWindows() As String
+	Public Shared Function GetUserNameWindows() As String
 		Dim compUser As String
 		Dim windowsUserName As String
 		Dim UsernameStartPos As Integer
 
-		compUser = WindowsIdentity.GetCurrent().Name.ToString
+		compUser = WindowsIdentity.GetCurrent().Name
 		UsernameStartPos = compUser.IndexOf("\")
 
 		windowsUserName = ""
@@ -169,8 +163,8 @@ Public Class Context
 
 		If Not RegKey Is Nothing Then
 
-			Dim keyNames() As String = RegKey.GetValueNames()
-			exist = keyNames.Where(Function(kName) kName = "username").Any
+			Dim valueNames() As String = RegKey.GetValueNames()
+			exist = valueNames.Where(Function(kName) kName = "username").Any
 			If Not RegKey Is Nothing AndAlso Not exist Then
 				RegKey.SetValue("username", GetUserNameWindows())
 			End If
