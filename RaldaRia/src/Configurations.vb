@@ -101,9 +101,9 @@ Public Class Configurations
                 Dim outlookFolder As Outlook.MAPIFolder = Nothing
                 ' A folder that can't be found is logged and skipped; the others still get their
                 ' watcher.
-                For Each dt As Object In ds.Tables(0).Rows
+                For Each row As Object In ds.Tables(0).Rows
                     Try
-                        outlookFolder = OutlookApp.Session.GetFolderFromID(CStr(dt("FolderID")), dt("StoreID"))
+                        outlookFolder = OutlookApp.Session.GetFolderFromID(CStr(row("FolderID")), row("StoreID"))
                     Catch ex As Exception
                         ErrorLog(ex, "Configurations - Refresh")
                         Continue For

@@ -48,13 +48,13 @@ Public Class EmailTemplates
             Exit Sub
         End If
 
-        Dim ostapp As Outlook.Application = CType(HostApplication, Outlook.Application)
+        Dim outlookApp As Outlook.Application = CType(HostApplication, Outlook.Application)
 
         ' Without a mail there is no page to load, so the window closes.
-        If ostapp Is Nothing Then Me.Close() : Exit Sub
-        Dim olobj As Object = ostapp.ActiveInspector.CurrentItem
+        If outlookApp Is Nothing Then Me.Close() : Exit Sub
+        Dim currentItem As Object = outlookApp.ActiveInspector.CurrentItem
 
-        MailItem = TryCast(olobj, Outlook.MailItem)
+        MailItem = TryCast(currentItem, Outlook.MailItem)
         If MailItem Is Nothing Then Me.Close() : Exit Sub
 
         ' WebView2=1 tells the page it is hosted in WebView2 rather than WebBrowser.

@@ -73,16 +73,16 @@ Imports System.Web
         ' Each level is created and then reopened writable, giving three nested keys under
         ' Software that end at OfficeAddIn.
         baseKey.CreateSubKey("Belrozo").Close()
-        Dim Key1 = baseKey.OpenSubKey("Belrozo", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
-        Key1.CreateSubKey("Belrozo").Close()
-        Dim Key2 = Key1.OpenSubKey("Belrozo", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
-        Key2.CreateSubKey("OfficeAddIn").Close()
-        Dim Key3 = Key2.OpenSubKey("OfficeAddIn", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
+        Dim companyKey = baseKey.OpenSubKey("Belrozo", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
+        companyKey.CreateSubKey("Belrozo").Close()
+        Dim productKey = companyKey.OpenSubKey("Belrozo", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
+        productKey.CreateSubKey("OfficeAddIn").Close()
+        Dim addInKey = productKey.OpenSubKey("OfficeAddIn", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
         ' SetValue rejects Nothing, so param1 and param2 must both be passed; each is stored as a
         ' string value.
-        Key3.SetValue("belrozourl", Param1)
-        Key3.SetValue("supportswebview2", Param2) 'Info if the add-in supports the WebView2 component
-        Key3.Close() : Key2.Close() : Key1.Close() : baseKey.Close()
+        addInKey.SetValue("belrozourl", Param1)
+        addInKey.SetValue("supportswebview2", Param2) 'Info if the add-in supports the WebView2 component
+        addInKey.Close() : productKey.Close() : companyKey.Close() : baseKey.Close()
     End Sub 'Install
 
     ' Override the 'Rollback' method.

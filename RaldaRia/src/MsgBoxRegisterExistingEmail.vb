@@ -26,7 +26,7 @@ Public Class MsgBoxRegisterExistingEmail
         BtNo.Text = GetResource("No")
     End Sub
 
-    Private Sub From_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub Form_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' The text is built on Shown, so DocumentNumber and FileName must be set before the dialog
         ' is displayed.
         lblMessage.Text = String.Format(GetResource("Msg_Info_CheckIn_Email_Incoming"), vbCrLf & DocumentNumber & "." & vbCrLf, FileName)

@@ -39,7 +39,7 @@ Public Class MsgBoxRegisterReplyEmail
         ChkNotAskAgain.Text = GetResource("Label_Save_Answer")
     End Sub 'Subroutine Load Resources
 
-    Private Sub From_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
+    Private Sub Form_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
         ' Layout and message both depend on ReplyDocumentNumber; Nothing and an empty string both
         ' count as no reply.
         ResizeForm()

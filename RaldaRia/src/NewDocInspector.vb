@@ -51,7 +51,7 @@ Public Class NewDocInspector
     End Sub
 
 
-    Private Sub NewDocExplorer_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub NewDocInspector_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         ' Only WebBrowser is docked, so WebViewer is sized here to fill the pane.
         WebViewer.Size = Me.ClientSize
     End Sub

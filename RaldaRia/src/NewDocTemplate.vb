@@ -28,7 +28,7 @@ Public Class NewDocTemplate
 
     End Sub
 
-    Private Sub ImportContactsConfig_Resize(sender As Object, e As System.EventArgs) Handles Me.Resize
+    Private Sub NewDocTemplate_Resize(sender As Object, e As System.EventArgs) Handles Me.Resize
         If SupportsWebview2 Then
             WebViewer.Size = ClientSize
         End If

@@ -91,8 +91,8 @@ Public Module OfficeFunctions
     Public Sub SetCustomProperty(Doc As Object, Name As String, Value As Object, isPropCustom As Boolean)
         Dim PropType As Long
         Dim objMyProp As Object
-        Dim Lin As Boolean = False
-        Dim MyValue As Object = Nothing
+        Dim LinkToContent As Boolean = False
+        Dim LinkSource As Object = Nothing
         Dim CultureInfo As New Globalization.CultureInfo(CultureInfoCode)
 
         'Bestimmen des eigenschaftstyps
@@ -109,7 +109,7 @@ Public Module OfficeFunctions
             If Not Enumerable.Range(1, CountingCustomProperties(Doc)).Any(Function(i) GetCustomPropertyName(Doc, i) = Name) Then
                 ' The arguments are Name, LinkToContent (False), Type, Value and LinkSource
                 ' (Nothing).
-                Doc.CustomDocumentProperties.GetType().InvokeMember("Add", Reflection.BindingFlags.InvokeMethod, Nothing, Doc.CustomDocumentProperties, New Object() {Name, Lin, PropType, Value, MyValue}, Nothing, CultureInfo, Nothing)
+                Doc.CustomDocumentProperties.GetType().InvokeMember("Add", Reflection.BindingFlags.InvokeMethod, Nothing, Doc.CustomDocumentProperties, New Object() {Name, LinkToContent, PropType, Value, LinkSource}, Nothing, CultureInfo, Nothing)
             Else
                 objMyProp = Doc.CustomDocumentProperties.GetType().InvokeMember("Item", Reflection.BindingFlags.GetProperty, Nothing, Doc.CustomDocumentProperties, New Object() {Name}, Nothing, CultureInfo, Nothing)
                 objMyProp.GetType().InvokeMember("Value", Reflection.BindingFlags.SetProperty, Nothing, objMyProp, New Object() {Value}, Nothing, CultureInfo, Nothing)

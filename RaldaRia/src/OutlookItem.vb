@@ -160,14 +160,14 @@ Public Class OutlookItem
         Dim outlookItemList As New List(Of OutlookItem)
 
         Try
-            Dim selectedItemQ As Object = Nothing
+            Dim selected As Object = Nothing
 
             ' An open message window reports "Inspector". Every other case, including no active
             ' window, falls back to the explorer selection.
             Select Case TypeName(app.ActiveWindow)
                 Case "Inspector"
-                    selectedItemQ = app.ActiveInspector.CurrentItem
-                    Dim mailItem As Outlook.MailItem = TryCast(selectedItemQ, Outlook.MailItem)
+                    selected = app.ActiveInspector.CurrentItem
+                    Dim mailItem As Outlook.MailItem = TryCast(selected, Outlook.MailItem)
 
                     If mailItem Is Nothing Then
                         strError = "O(s) item(s) selecionado(s) deve(m) ser do tipo email."
@@ -179,12 +179,12 @@ Public Class OutlookItem
 
                     If outlookItem IsNot Nothing Then outlookItemList.Add(outlookItem)
                 Case Else
-                    selectedItemQ = app.ActiveExplorer.Selection
+                    selected = app.ActiveExplorer.Selection
 
                     ' The whole selection is checked before any item is saved, so a mixed
                     ' selection saves nothing and writes no temp files.
-                    For Each skt As Object In selectedItemQ
-                        If Not (TypeOf skt Is Outlook.MailItem) Then
+                    For Each selectedItem As Object In selected
+                        If Not (TypeOf selectedItem Is Outlook.MailItem) Then
                             strError = "O(s) item(s) selecionado(s) deve(m) ser do tipo email."
 
                             Return outlookItemList
@@ -193,8 +193,8 @@ Public Class OutlookItem
 
                     ' The typed loop variable is only valid because of the check above. Without
                     ' it, a non-mail item would throw here.
-                    For Each skt As Outlook.MailItem In selectedItemQ
-                        outlookItem = SaveItem(skt)
+                    For Each selectedMail As Outlook.MailItem In selected
+                        outlookItem = SaveItem(selectedMail)
 
                         If outlookItem IsNot Nothing Then outlookItemList.Add(outlookItem)
                     Next

@@ -260,18 +260,18 @@ Public Class Progress
                             BelroZoRecordType = "DOCS"
                         End If
 
-                        Dim CanSaveNewVersion As Boolean = False
+                        Dim IsDocClosed As Boolean = False
                         If Not String.IsNullOrEmpty(BelroZoDocID) Then
                             ds = Services.ListDocs(BelroZoDocID, False, False, False, False, False, False, False, True)
                             If BelroZoFunctions.DsValid(ds) = True Then
                                 ' When the server lists the document with IsClosed = "1", no
                                 ' upload is made and Answer is set to -57, handled below as a
                                 ' closed document.
-                                CanSaveNewVersion = (ds.Tables(0).Rows(0)("IsClosed").ToString = "1")
+                                IsDocClosed = (ds.Tables(0).Rows(0)("IsClosed").ToString = "1")
                             End If
                         End If
 
-                        If CanSaveNewVersion = True Then
+                        If IsDocClosed = True Then
                             Answer = -57
                         ElseIf Type = RegisterOfficeTypes.CheckOutCheckIn Then
                             Answer = Services.CheckOutCheckIn(BelroZoDocID, BelroZoFileID, Name, Bytes)
@@ -558,7 +558,7 @@ Public Class Progress
     ''' <summary>
     ''' RegisterType is set back to CheckIn so the next run starts with a plain check-in.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles BtClose.Click
+    Private Sub BtClose_Click(sender As Object, e As EventArgs) Handles BtClose.Click
         'Close the form
         RegisterType = RegisterOfficeTypes.CheckIn
         Me.Close()
