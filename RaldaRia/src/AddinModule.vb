@@ -171,7 +171,7 @@ Public Class AddinModule
     End Sub
 
     Private Sub AdxRibbonButtonMailReadEmailTemplate_OnClick(sender As Object, control As AddinExpress.MSO.IRibbonControl, pressed As Boolean) Handles AdxRibbonButtonMailReadEmailTemplate.OnClick
-        If control Is Nothing OrElse control Is Nothing Then Exit Sub
+        If control Is Nothing Then Exit Sub
 
         ' A new form is created on every click and replaces the previous reference. Nothing is
         ' shown when login fails.
@@ -235,16 +235,14 @@ Public Class AddinModule
     Private Sub AdxRibbonButtonFolder_OnClick(sender As Object, control As AddinExpress.MSO.IRibbonControl, pressed As Boolean) Handles AdxRibbonButtonFolder.OnClick
         If control Is Nothing Then Exit Sub
 
-        Dim ctx = control
-
         ' Context is accessed late-bound and is expected to be the right-clicked Outlook folder.
         ' Its EntryID and StoreID identify that folder for the rule.
-        If Not ctx Is Nothing Then
+        If Not control Is Nothing Then
             FormFolderConfig = New FolderConfig()
             If FormFolderConfig.SucessLoggedIn Then
-                FormFolderConfig.FolderID = ctx.Context.EntryID
-                FormFolderConfig.FolderPath = ctx.Context.FullFolderPath
-                FormFolderConfig.StoreID = ctx.Context.StoreID
+                FormFolderConfig.FolderID = control.Context.EntryID
+                FormFolderConfig.FolderPath = control.Context.FullFolderPath
+                FormFolderConfig.StoreID = control.Context.StoreID
                 FormFolderConfig.Show()
                 FormFolderConfig.Focus()
             End If
@@ -290,7 +288,7 @@ Public Class AddinModule
     Private Sub adxOutlookEvents_ItemSend(sender As Object, e As ADXOlItemSendEventArgs) Handles adxOutlookEvents.ItemSend
         Dim newDocInspector As NewDocInspector = Nothing
         Dim nItem As Microsoft.Office.Interop.Outlook.MailItem
-        Dim sendEmail As Outlook.MAPIFolder
+        Dim sentFolder As Outlook.MAPIFolder
         Dim docId As String = String.Empty
         Dim replyDocTypeDocId As Integer = 0
         Dim originalDocId As String = String.Empty
@@ -362,8 +360,8 @@ Public Class AddinModule
                 frm.DocId = docId
                 Try
                     Common.MarkControledID(nItem, docId)
-                    sendEmail = nItem.SaveSentMessageFolder
-                    frm.ConnectTo(sendEmail, True)
+                    sentFolder = nItem.SaveSentMessageFolder
+                    frm.ConnectTo(sentFolder, True)
                 Catch ex As Exception
                     ' Any failure in this block, including marking the mail, is reported as the
                     ' sent-items folder not being found.
@@ -374,8 +372,8 @@ Public Class AddinModule
                 frm.DocId = EmailActions.GetUserProperty(nItem, "DocID")
                 Try
                     Common.MarkControledID(nItem, frm.DocId)
-                    sendEmail = nItem.SaveSentMessageFolder
-                    frm.ConnectTo(sendEmail, True)
+                    sentFolder = nItem.SaveSentMessageFolder
+                    frm.ConnectTo(sentFolder, True)
                 Catch ex As Exception
                     Throw New Exception(Common.GetResource("Error_Sent_Items_Folder_Not_Found"))
                 End Try
@@ -385,8 +383,8 @@ Public Class AddinModule
                 frm.FileID = EmailActions.GetUserProperty(nItem, "FileID")
                 Try
                     Common.MarkControledID(nItem, frm.DocId)
-                    sendEmail = nItem.SaveSentMessageFolder
-                    frm.ConnectTo(sendEmail, True)
+                    sentFolder = nItem.SaveSentMessageFolder
+                    frm.ConnectTo(sentFolder, True)
                 Catch ex As Exception
                     Throw New Exception(Common.GetResource("Error_Sent_Items_Folder_Not_Found"))
                 End Try

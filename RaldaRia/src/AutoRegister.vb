@@ -18,7 +18,7 @@ Public Module AutoRegister
         Dim hostApp As Microsoft.Office.Interop.Outlook.Application = Nothing
         Dim selection As Microsoft.Office.Interop.Outlook.Selection = Nothing
         Dim item As Microsoft.Office.Interop.Outlook.MailItem = Nothing
-        Dim mailitem As OutlookItem = Nothing
+        Dim savedItem As OutlookItem = Nothing
         Dim docID As String = ""
         Dim dsDoc As System.Data.DataSet = Nothing
         Dim rowDoc As System.Data.DataRow = Nothing
@@ -60,79 +60,75 @@ Public Module AutoRegister
                 Return False
             End If
 
-            With item
+            'get email docID
+            docID = GetEmailDocID(item)
+            If String.IsNullOrEmpty(docID) Then
+                'email not registered, return false to check for additional registers
+                Return False
+            End If
 
-                'get email docID
-                docID = GetEmailDocID(item)
-                If String.IsNullOrEmpty(docID) Then
-                    'email not registered, return false to check for additional registers
+            ' Table 0 must hold the document row and table 1 its files; both are used below.
+            dsDoc = Services.ListDocs(docID, False, False, False, False, True, False, False, True)
+            If Not BelroZoFunctions.DsValid(dsDoc) Then
+                Throw New Exception(Common.GetResource("Msg_Error_Load_Document"))
+            End If
+
+            rowDoc = dsDoc.Tables(0).Rows(0)
+            If rowDoc Is Nothing Then
+                Throw New Exception(Common.GetResource("Msg_Error_Load_Document"))
+            End If
+
+            If dsDoc.Tables.Count < 2 Then
+                Throw New Exception(Common.GetResource("Msg_Error_Load_Document_Attachments"))
+            End If
+
+            'we create the new version with a reply email
+            If rowDoc("DocTypeID").ToString() = BelroZoFunctions.Application("ReplyEmailDocTypeID") Then
+                ' Documents of the reply-email type are left to the reply registration path.
+                Return False
+            End If
+
+            'obtain the main file row associed with document
+            rowMainFile = (From row As System.Data.DataRow In dsDoc.Tables(1).Rows Where Not row("FileExtension") Is DBNull.Value AndAlso row("FileExtension") = ".msg" AndAlso Not row("MainFile") Is DBNull.Value AndAlso row("MainFile") = "1" Select row).FirstOrDefault()
+            ' Only a file flagged as main with extension ".msg" qualifies. A document whose
+            ' main file has another type is not re-checked in.
+            If rowMainFile Is Nothing Then
+                Return False
+            End If
+
+            ' Without a FileID there is no file for CheckOutCheckIn to version.
+            If rowMainFile("FileID") Is DBNull.Value OrElse rowMainFile("FileID").ToString = "" Then
+                Return False
+            End If
+
+            'ask user if he wants to create a new checkin to the document with the same reply email
+            Dim msgBoxDialog As New MsgBoxRegisterExistingEmail With {
+            .DocumentNumber = rowDoc("DocNumber").ToString,
+            .FileName = rowMainFile("Name").ToString
+            }
+
+            With msgBoxDialog
+                If .ShowDialog() <> DialogResult.Yes Then
                     Return False
                 End If
-
-                ' Table 0 must hold the document row and table 1 its files; both are used below.
-                dsDoc = Services.ListDocs(docID, False, False, False, False, True, False, False, True)
-                If Not BelroZoFunctions.DsValid(dsDoc) Then
-                    Throw New Exception(Common.GetResource("Msg_Error_Load_Document"))
-                End If
-
-                rowDoc = dsDoc.Tables(0).Rows(0)
-                If rowDoc Is Nothing Then
-                    Throw New Exception(Common.GetResource("Msg_Error_Load_Document"))
-                End If
-
-                If dsDoc.Tables.Count < 2 Then
-                    Throw New Exception(Common.GetResource("Msg_Error_Load_Document_Attachments"))
-                End If
-
-                'we create the new version with a reply email
-                If rowDoc("DocTypeID").ToString() = BelroZoFunctions.Application("ReplyEmailDocTypeID") Then
-                    ' Documents of the reply-email type are left to the reply registration path.
-                    Return False
-                End If
-
-                'obtain the main file row associed with document
-                rowMainFile = (From row As System.Data.DataRow In dsDoc.Tables(1).Rows Where Not row("FileExtension") Is DBNull.Value AndAlso row("FileExtension") = ".msg" AndAlso Not row("MainFile") Is DBNull.Value AndAlso row("MainFile") = "1" Select row).FirstOrDefault()
-                ' Only a file flagged as main with extension ".msg" qualifies. A document whose
-                ' main file has another type is not re-checked in.
-                If rowMainFile Is Nothing Then
-                    Return False
-                End If
-
-                ' Without a FileID there is no file for CheckOutCheckIn to version.
-                If rowMainFile("FileID") Is DBNull.Value OrElse rowMainFile("FileID").ToString = "" Then
-                    Return False
-                End If
-
-                'ask user if he wants to create a new checkin to the document with the same reply email
-                Dim msgBoxDialog As New MsgBoxRegisterExistingEmail With {
-                .DocumentNumber = rowDoc("DocNumber").ToString,
-                .FileName = rowMainFile("Name").ToString
-                }
-
-                With msgBoxDialog
-                    If .ShowDialog() <> DialogResult.Yes Then
-                        Return False
-                    End If
-                End With
-
-                'create a new checkin with the same email. Create new version
-                mailitem = OutlookItem.Load(item)
-                If mailitem Is Nothing Then
-                    Throw New Exception(Common.GetResource("Msg_Error_Load_Answer_Email"))
-                End If
-
-                ' Any result above 0 counts as success. The email is then marked with the doc ID
-                ' so GetEmailDocID finds it later.
-                If Services.CheckOutCheckIn(docID, rowMainFile("FileID").ToString(), mailitem.FileName, mailitem.File) > 0 Then
-                    Common.MarkControledID(item, docID)
-                    MsgBox(Common.GetResource("Msg_Sucess_Create_Version"), , "Belrozo")
-                    isTransfered = True
-
-                Else
-                    MsgBox(Common.GetResource("Msg_Error_Create_Version"), , "Belrozo")
-                End If
-
             End With
+
+            'create a new checkin with the same email. Create new version
+            savedItem = OutlookItem.Load(item)
+            If savedItem Is Nothing Then
+                Throw New Exception(Common.GetResource("Msg_Error_Load_Answer_Email"))
+            End If
+
+            ' Any result above 0 counts as success. The email is then marked with the doc ID
+            ' so GetEmailDocID finds it later.
+            If Services.CheckOutCheckIn(docID, rowMainFile("FileID").ToString(), savedItem.FileName, savedItem.File) > 0 Then
+                Common.MarkControledID(item, docID)
+                MsgBox(Common.GetResource("Msg_Sucess_Create_Version"), , "Belrozo")
+                isTransfered = True
+
+            Else
+                MsgBox(Common.GetResource("Msg_Error_Create_Version"), , "Belrozo")
+            End If
 
         Catch ex As Exception
             ' Errors are logged, not shown. Returning False lets the caller carry on as if the
@@ -221,7 +217,7 @@ Public Module AutoRegister
             Return -1
         End If
 
-        If String.IsNullOrEmpty(originalEmailEntryID) OrElse String.IsNullOrEmpty(originalEmailEntryID) OrElse String.IsNullOrEmpty(originalEmailStoreID) Then
+        If String.IsNullOrEmpty(originalEmailEntryID) OrElse String.IsNullOrEmpty(originalEmailStoreID) Then
             Return -1
         End If
 
@@ -232,7 +228,7 @@ Public Module AutoRegister
         Dim dsDoc As System.Data.DataSet = Nothing
         Dim dsDocAssoc As System.Data.DataSet = Nothing
         Dim rowReplyDoc As System.Data.DataRow = Nothing
-        Dim msgBox As MsgBoxRegisterReplyEmail = Nothing
+        Dim replyDialog As MsgBoxRegisterReplyEmail = Nothing
         Dim registerid As Integer = 0
         Dim createDoc As Boolean = False
         Dim isNewVersion As Boolean = False
@@ -278,7 +274,7 @@ Public Module AutoRegister
             End If
 
             'ask for user confirmation to create a document or create a new version to an existing document
-            msgBox = New MsgBoxRegisterReplyEmail With {
+            replyDialog = New MsgBoxRegisterReplyEmail With {
             .DocumentNumber = dsDoc.Tables(0).Rows(0)("DocNumber"),
             .DocumentSubject = dsDoc.Tables(0).Rows(0)("Subject"),
             .ReplyDocumentNumber = If(rowReplyDoc IsNot Nothing, rowReplyDoc("DocNumber").ToString(), ""),
@@ -287,58 +283,58 @@ Public Module AutoRegister
 
             If String.IsNullOrEmpty(storedResult) Then
                 ' Modal; Result and SaveResult are read after it closes.
-                msgBox.ShowDialog()
+                replyDialog.ShowDialog()
 
                 'lets check if the user marked the info in to not show the form again for the original email reply ('reply yes' register)
-                If msgBox.SaveResult Then
+                If replyDialog.SaveResult Then
                     ' The stored answer stops this dialog from showing for later replies to the
                     ' same original email.
                     BelroZoFunctions.SetMailProperty(originalMailItem,
                         New MailProperty() With {
                             .Name = "BelrozoOriginalEmailRegisterEmailResult",
                             .Type = Microsoft.Office.Interop.Outlook.OlUserPropertyType.olText,
-                            .Value = msgBox.Result
+                            .Value = replyDialog.Result
                         }, False
                     )
                 End If
             Else
-                msgBox.Result = [Enum].Parse(GetType(MsgBoxRegisterReplyEmail.MsxBoxReplyResult), storedResult)
+                replyDialog.Result = [Enum].Parse(GetType(MsgBoxRegisterReplyEmail.MsxBoxReplyResult), storedResult)
             End If
 
-            ' msgBox holds the answer, given now or stored before.
-            If msgBox Is Nothing Then
+            ' replyDialog holds the answer, given now or stored before.
+            If replyDialog Is Nothing Then
                 Return -1
             End If
 
             'user selected the option to don't create the reply doc
-            If msgBox.Result = MsgBoxRegisterReplyEmail.MsxBoxReplyResult.No Then
+            If replyDialog.Result = MsgBoxRegisterReplyEmail.MsxBoxReplyResult.No Then
                 Return -1
             End If
 
 
             'saves the original draft reply to the temp area
-            Dim mailitemtransferido As OutlookItem = Nothing
+            Dim draftItem As OutlookItem = Nothing
             Dim idTempArea As Integer = 0
 
-            mailitemtransferido = OutlookItem.Load(mailitem)
-            If mailitemtransferido Is Nothing Then
+            draftItem = OutlookItem.Load(mailitem)
+            If draftItem Is Nothing Then
                 Return 0
             End If
 
             ' A draft may have no sender yet, so the sending account's SMTP address and display
             ' name fill it in. Failures are ignored and the save goes on with an empty sender.
-            If mailitemtransferido.FromAddress = "" Then
+            If draftItem.FromAddress = "" Then
                 Try
                     Dim outlookAccount As Microsoft.Office.Interop.Outlook.Account = mailitem.SendUsingAccount
-                    If Not outlookAccount Is Nothing Then mailitemtransferido.FromAddress = outlookAccount.SmtpAddress : mailitemtransferido.FromName = outlookAccount.DisplayName
-                Catch inerex As Exception
+                    If Not outlookAccount Is Nothing Then draftItem.FromAddress = outlookAccount.SmtpAddress : draftItem.FromName = outlookAccount.DisplayName
+                Catch ex As Exception
                 End Try
             End If
 
             'Transfer the eml file to the temporary area table and consume the temporary IdFile
             'Save draft email to temporary area (the unique identifier is the email msg-id property)
             'The Outlook Item maight have the same msg-id but different informmation because this is the draft item. In the temp area, every outlook item is inserted or updated to the most updated info
-            idTempArea = Services.SaveOutlookFileToTemporaryArea(mailitemtransferido)
+            idTempArea = Services.SaveOutlookFileToTemporaryArea(draftItem)
             ' A temp-area ID below 1 means the save failed.
             If idTempArea < 1 Then
                 Return 0
@@ -350,12 +346,12 @@ Public Module AutoRegister
                 createDoc = True
             Else
                 'user selected yes in the msgbox to register as a new version
-                If msgBox.Result = MsgBoxRegisterReplyEmail.MsxBoxReplyResult.Yes Then
+                If replyDialog.Result = MsgBoxRegisterReplyEmail.MsxBoxReplyResult.Yes Then
                     isNewVersion = True
                 End If
 
                 'user selected new register
-                If msgBox.Result = MsgBoxRegisterReplyEmail.MsxBoxReplyResult.NewRegister Then
+                If replyDialog.Result = MsgBoxRegisterReplyEmail.MsxBoxReplyResult.NewRegister Then
                     createDoc = True
                 End If
             End If

@@ -183,7 +183,6 @@ Public Module BelroZoFunctions
                         Optional ByVal errorInfo As String = "")
         Dim sw As StreamWriter = Nothing
         Dim MyDocPath As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments
-        Dim Filepath As String = My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor
         Dim Filename As String = "Errorlog" & System.DateTime.Now.ToString("yyyy-MM-dd") & ".txt"
         Dim timestamp As String
         Dim Message As String = ""

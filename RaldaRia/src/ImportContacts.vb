@@ -23,7 +23,6 @@ Public Class ImportContacts
     Dim _resultErrorMessage As String
 
     Dim ds As DataSet
-    Dim configVars As Collections.Specialized.NameValueCollection
 
     Public Sub New()
         ' This call is required by the Windows Form Designer.
@@ -133,7 +132,7 @@ Public Class ImportContacts
                 Else
                     ' The count passed here is the running number of processed rows. The progress
                     ' handler does not read it.
-                    worker.ReportProgress(ThContactsParams.iCount, CType(row.Item("FirstName").ToString() + " " + row.Item("SurName").ToString(), Object))
+                    worker.ReportProgress(ThContactsParams.iCount, row.Item("FirstName").ToString() + " " + row.Item("SurName").ToString())
                 End If
             Next row
 
@@ -156,7 +155,6 @@ Public Class ImportContacts
         With row
             copyContact.FullName = String.Format("{0} {1}", .Item("FirstName").ToString(), .Item("SurName").ToString())
             copyContact.JobTitle = .Item("Role").ToString()
-            copyContact.Email1Address = .Item("Email").ToString()
             copyContact.Email1Address = .Item("Email").ToString()
             copyContact.BusinessTelephoneNumber = .Item("Telephone").ToString()
             copyContact.MobileTelephoneNumber = .Item("MobilePhone").ToString()
@@ -208,7 +206,6 @@ Public Class ImportContacts
             ' SurName.
             contactItem.FullName = .Item("ContactName").ToString()
             contactItem.JobTitle = .Item("Role").ToString()
-            contactItem.Email1Address = .Item("Email").ToString()
             contactItem.Email1Address = .Item("Email").ToString()
             contactItem.BusinessTelephoneNumber = .Item("Telephone").ToString()
             contactItem.MobileTelephoneNumber = .Item("MobilePhone").ToString()

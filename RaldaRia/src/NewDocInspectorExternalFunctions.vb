@@ -49,7 +49,6 @@ Public Class NewDocExplorerExternalFunctions
                 Dim item As Microsoft.Office.Interop.Outlook.MailItem = CType(objectItem, Microsoft.Office.Interop.Outlook.MailItem)
 
                 Common.MarkControledID(item, docid)
-                objectItem = CType(item, Object)
             End If
         End If
 

@@ -223,14 +223,14 @@ Module Services
     ''' the same registry read and possible message box.
     ''' </summary>
     Public Function GetApiEndPointName() As String
-        Dim pt As String
+        Dim endpointName As String
         If GetBelrozoUrl.ToLower.StartsWith("https://") Then
-            pt = "HTTPS"
+            endpointName = "HTTPS"
         Else
-            pt = "HTTP"
+            endpointName = "HTTP"
         End If
 
-        Return pt
+        Return endpointName
     End Function
 
     ''' <summary>
@@ -648,11 +648,11 @@ Module Services
                 End If
             End If
 
-        Catch SoapEx As FaultException(Of APIDocs.APIException)
+        Catch faultEx As FaultException(Of APIDocs.APIException)
 
             ' Server faults are shown to the user and not logged. retCmd stays -1 because the call
             ' never returned.
-            MsgBox(String.Format(Common.GetResource("Msg_Generic_Error"), SoapEx.Detail.Description), , "Belrozo")
+            MsgBox(String.Format(Common.GetResource("Msg_Generic_Error"), faultEx.Detail.Description), , "Belrozo")
 
         Catch ex As Exception
 
@@ -911,8 +911,8 @@ Module Services
             Dim clsWS As New Docs.Docs
 
             Configure(clsWS)
-            ' The status code 15 and the empty strings are passed to the service as they stand.
-            retCmd = clsWS.SaveStatus(clsContext.Domain, clsContext.UserName, clsContext.Password, clsContext.IP, "", docID, 15, docStatusInfo, "", "")
+            ' The empty strings are passed to the service as they stand.
+            retCmd = clsWS.SaveStatus(clsContext.Domain, clsContext.UserName, clsContext.Password, clsContext.IP, "", docID, CInt(DocStatusTypes.SentByEmail), docStatusInfo, "", "")
 
         Catch ex As Exception
 
