@@ -237,15 +237,13 @@ Public Class AddinModule
 
         ' Context is accessed late-bound and is expected to be the right-clicked Outlook folder.
         ' Its EntryID and StoreID identify that folder for the rule.
-        If Not control Is Nothing Then
-            FormFolderConfig = New FolderConfig()
-            If FormFolderConfig.SucessLoggedIn Then
-                FormFolderConfig.FolderID = control.Context.EntryID
-                FormFolderConfig.FolderPath = control.Context.FullFolderPath
-                FormFolderConfig.StoreID = control.Context.StoreID
-                FormFolderConfig.Show()
-                FormFolderConfig.Focus()
-            End If
+        FormFolderConfig = New FolderConfig()
+        If FormFolderConfig.SucessLoggedIn Then
+            FormFolderConfig.FolderID = control.Context.EntryID
+            FormFolderConfig.FolderPath = control.Context.FullFolderPath
+            FormFolderConfig.StoreID = control.Context.StoreID
+            FormFolderConfig.Show()
+            FormFolderConfig.Focus()
         End If
     End Sub
 #End Region
